@@ -259,7 +259,7 @@ Public Class frmMain
         lic.ActivationKeyLength = 8
         lic.SoftwareKeyLength = 8
 
-        lic.SoftwarePassword = "YOUR_SOFTWARE_PASSWORD"
+        lic.SoftwarePassword = "BAKALELA"
         lic.HideLicenseFile = True
         ' The result is read once at startup. Registering through the Register dialog does not
         ' change mLicOk while the program is running.

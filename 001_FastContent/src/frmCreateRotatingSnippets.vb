@@ -1,0 +1,4 @@
+Public Class frmCreateRotatingSnippets
+    Inherits ChildForm
+    Public Project_id As Integer
+End Class

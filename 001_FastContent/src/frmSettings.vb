@@ -1,0 +1,4 @@
+Public Class frmSettings
+    Inherits System.Windows.Forms.Form
+
+End Class

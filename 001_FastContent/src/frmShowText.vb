@@ -1,0 +1,4 @@
+Public Class frmShowText
+    Inherits System.Windows.Forms.Form
+    Public Info As String
+End Class

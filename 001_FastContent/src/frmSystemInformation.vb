@@ -1,0 +1,4 @@
+Public Class frmSystemInformation
+    Inherits System.Windows.Forms.Form
+
+End Class

@@ -1,0 +1,4 @@
+Public Class frmTempleateTags
+    Inherits ChildForm
+
+End Class

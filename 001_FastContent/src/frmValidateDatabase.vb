@@ -1,0 +1,4 @@
+Public Class frmValidateDatabase
+    Inherits System.Windows.Forms.Form
+
+End Class

@@ -1,0 +1,4 @@
+Public Class frmViewFeed
+    Inherits System.Windows.Forms.Form
+    Public FeedFileName As String
+End Class

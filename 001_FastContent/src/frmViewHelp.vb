@@ -1,0 +1,4 @@
+Public Class frmViewHelp
+    Inherits System.Windows.Forms.Form
+
+End Class

@@ -1,0 +1,4 @@
+Public Class frmViewLogFile
+    Inherits System.Windows.Forms.Form
+
+End Class
