@@ -7,7 +7,7 @@ Public Class FormsConstructTests
             Try
                 CType(Activator.CreateInstance(GetType(FastContent.frmMain).Assembly.GetType("FastContent." & name)), Form).Dispose()
             Catch ex As Exception
-                failed &= name & ": " & ex.GetBaseException().ToString() & vbLf
+                failed &= name & ": " & ex.GetBaseException().Message & vbLf
             End Try
         Next
         Assert.Equal("", failed)

@@ -64,10 +64,20 @@ Public Class DataProvider
     ''' <returns>True if the execution was successful.</returns>
     ''' <remarks></remarks>
     Function ExecuteNonQuery(ByVal sqltext As String) As Boolean
+        Return ExecuteNonQuery(sqltext, New Object() {})
+    End Function
+
+    ''' <summary>
+    ''' As above, with values for the positional ? placeholders, in order.
+    ''' </summary>
+    Function ExecuteNonQuery(ByVal sqltext As String, ByVal ParamArray values() As Object) As Boolean
         Dim cmd As OleDbCommand
 
         cmd = mOleDbConnection.CreateCommand
         cmd.CommandText = sqltext
+        For Each value As Object In values
+            cmd.Parameters.AddWithValue("?", value)
+        Next
 
         Try
             Dim i As Integer

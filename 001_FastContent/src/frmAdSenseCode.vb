@@ -63,8 +63,7 @@ Public Class frmAdSenseCode
 
     Private Function SaveAdsenseCode() As Boolean
         Dim lcSql As String
-        ' The view is filled only in Load, so this choice between insert and update follows
-        ' whatever row existed when the window opened.
+        ' The view is filled in Load; after the first insert it gets a row too, so later saves update.
         If dvAdSenseCode.Count = 0 Then 'this will return zero if record is not found in the table  
             lcSql = "INSERT INTO AdSenseCode(PROJECT_ID,ADUNIT1,ADUNIT2,ADUNIT3,SEARCHCODE) VALUES("
             lcSql &= Me.mProject_id.ToString & ","
@@ -75,6 +74,7 @@ Public Class frmAdSenseCode
             lcSql &= "'" & txtAdUnit3.Text.TrimEnd.Replace("'", "''") & "',"
             lcSql &= "'" & txtSearchCode.Text.TrimEnd.Replace("'", "''") & "')" ' here searchcode is added 
             If mDP.ExecuteNonQuery(lcSql) Then
+                dvAdSenseCode.Table.Rows.Add(dvAdSenseCode.Table.NewRow())
                 Return True
             Else
                 Return False

@@ -162,7 +162,7 @@ Public Class frmEditArticles
         End If
     End Sub
 
-    Private Sub chkRemoveHtml_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub chkRemoveHtml_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkRemoveHtml.CheckedChanged
         If dvArticle.Count > 0 Then
             If chkRemoveHtml.Checked Then
                 txtArticle.Text = RemoveHTML(CStr(dvArticle.Item(mCurrentIndex)("Article_text")))
@@ -463,15 +463,8 @@ Public Class frmEditArticles
         If dvArticle.Count > 0 Then
             Dim frm As New frmViewArticle
             Dim URL As String
-            ' For these two sources, ARTICLE_URL holds a path that gets the site prefix. Any other
-            ' source must store a complete URL. Source names are compared without regard to case.
-            If CStr(dvArticle.Item(mCurrentIndex)("SOURCE")).ToUpper = "ideamarketers.com".ToUpper Then
-                URL = "http://www.ideamarketers.com/library/" & CStr(dvArticle.Item(mCurrentIndex)("ARTICLE_URL"))
-            ElseIf CStr(dvArticle.Item(mCurrentIndex)("SOURCE")).ToUpper = "ezinearticles.com".ToUpper Then
-                URL = "http://www.ezinearticles.com" & CStr(dvArticle.Item(mCurrentIndex)("ARTICLE_URL"))
-            Else
-                URL = CStr(dvArticle.Item(mCurrentIndex)("article_url"))
-            End If
+            ' The search stores the complete address, site prefix included.
+            URL = CStr(dvArticle.Item(mCurrentIndex)("article_url"))
 
             frm.ArticleURL = URL
             frm.WindowState = FormWindowState.Maximized

@@ -29,7 +29,7 @@ Public Class frmGeneratePages
     Private articlesPerIndexPage As Integer
     Private FileExtension As String
     Private First_As_Index As Boolean
-    Private mMaxFileNameLength As Integer
+    Friend Shared mMaxFileNameLength As Integer
 
     Private indexFile As String
     Private articleFile As String
@@ -44,7 +44,7 @@ Public Class frmGeneratePages
 
     Private Open_Articles_In_New_Window As Boolean
     Private Save_Articles_In_Directory As Boolean
-    Private UseDashesInFileName As Boolean = True
+    Private Shared UseDashesInFileName As Boolean = True
 
     Private mGoogle_AdUnit1 As String
     Private mGoogle_AdUnit2 As String
@@ -106,7 +106,7 @@ Public Class frmGeneratePages
                 MsgBox("There is no articles for page generation !!!", MsgBoxStyle.Information)
             End If
         Else
-            MsgBox("File dose not exist :" & mIndexTemplate)
+            MsgBox("File dose not exist :" & indexFile)
         End If
 
     End Sub
@@ -1088,7 +1088,7 @@ Public Class frmGeneratePages
     ''' then "tips-tricks-part-1". Titles that differ only in removed characters, or after 60
     ''' characters, map to the same file, and the later page overwrites the earlier one.
     ''' </summary>
-    Private Function TitleToFileName(ByVal title As String) As String
+    Friend Shared Function TitleToFileName(ByVal title As String) As String
         Dim fileName As String
         'remove special characters
         If UseDashesInFileName Then

@@ -295,9 +295,6 @@ Public Class frmMain
     ''' The exception is written to the log only after the user closes the dialog.
     ''' </summary>
     Private Sub HandleExp(ByVal Sender As Object, ByVal t As Threading.ThreadExceptionEventArgs)
-        Dim frm As New frmShowException
-        frm.exep = t.Exception
-        frm.ShowDialog()
         mLogger.WriteException(t.Exception)
     End Sub
 

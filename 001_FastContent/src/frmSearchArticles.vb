@@ -636,6 +636,8 @@ Public Class frmSearchArticles
                         If mDP.ExecuteScalar(strSQL) > 20 Then
                             MsgBox("In demo version only 20 articles per project can be retrived !!!", MsgBoxStyle.Exclamation)
                             MsgBox("This project allready contain more than 20 articles selected/retrived !!!", MsgBoxStyle.Exclamation)
+                            mDP.CloseConnection()
+                            Button2.Enabled = True
                             Exit Sub
                         End If
                     End If
@@ -862,8 +864,6 @@ Public Class frmSearchArticles
             tmpStr = "<font style=""background-color:#FFFF00;"">"
             mTitle = mTitle.Replace(tmpStr, "")
             mTitle = mTitle.Replace("</font>", "")
-            ' Apostrophes are doubled for SQL literals, and TITLE keeps this doubled form.
-            mTitle = mTitle.Replace("'", "''")
             mPattern = "&#63;"
             mAuthor = mAuthor.Replace(mPattern, "?")
             mPattern = "&#58;"
@@ -878,13 +878,10 @@ Public Class frmSearchArticles
             mAuthor = mAuthor.Replace(mPattern, ")")
             mPattern = "&nbsp;"
             mAuthor = mAuthor.Replace(mPattern, "")
-            mAuthor = mAuthor.Replace("'", "''")
             ' This is a last chance to skip article if it allready exist in database
             Dim strSQL As String
             ' The lookup key is the title with every apostrophe turned into a space, the same form
-            ' stored in SNIPPET, so titles already saved for this project are skipped. The title's
-            ' apostrophes are already doubled here, so each one becomes two spaces in both places
-            ' and the keys still compare equal.
+            ' stored in SNIPPET, so titles already saved for this project are skipped.
             strSQL = "SELECT 1 FROM ARTICLES WHERE RTRIM(snippet)='" & mTitle.TrimEnd.Replace("'", " ") & "' AND PROJECT_ID=" & mProject_id.ToString
             If mDP.ExecuteScalar(strSQL) <> 1 Then
                 ' The same key filters the rows already listed, so a headline found under another
@@ -1045,7 +1042,6 @@ Public Class frmSearchArticles
                         tmpStr = "<font style=""background-color:#FFFF00;"">"
                         title = title.Replace(tmpStr, "")
                         title = title.Replace("</font>", "")
-                        title = title.Replace("'", "''")
                         Dim strSQL As String
                         strSQL = "SELECT 1 FROM ARTICLES WHERE RTRIM(snippet)='" & title.TrimEnd.Replace("'", " ") & "' AND PROJECT_ID=" & mProject_id.ToString
                         mDP.OpenConnection()

@@ -23,20 +23,11 @@ Public Class frmTemplateEditor
     End Sub
 
     ''' <summary>
-    ''' Each tag string here must match a case in SetDescription exactly, or selecting it leaves the
-    ''' old description showing.
+    ''' The tag lists live in TemplateTags, which Templeate Tags reads too.
     ''' </summary>
     Private Sub FillSitemapTags()
         Me.cboTags.Items.Clear()
-        Me.cboTags.Items.Add("[%META_TITLE%]")
-        Me.cboTags.Items.Add("[%META_DESCRIPTION%]")
-        Me.cboTags.Items.Add("[%META_KEYWORDS%]")
-        Me.cboTags.Items.Add("[%ARTICLES_INDEX%]")
-        Me.cboTags.Items.Add("[%GOOGLE_ADUNIT1%]")
-        Me.cboTags.Items.Add("[%GOOGLE_ADUNIT2%]")
-        Me.cboTags.Items.Add("[%GOOGLE_ADUNIT3%]")
-        Me.cboTags.Items.Add("[%GOOGLE_SEARCH%]")
-        Me.cboTags.Items.Add("[%PROJECT_NAME%]")
+        Me.cboTags.Items.AddRange(TemplateTags.SitemapTags)
         ' Setting the index raises SelectedIndexChanged, so the label shows the first tag's
         ' description whenever the list is refilled.
         Me.cboTags.SelectedIndex = 0
@@ -44,25 +35,7 @@ Public Class frmTemplateEditor
 
     Private Sub FillArticleTags()
         Me.cboTags.Items.Clear()
-        Me.cboTags.Items.Add("[%META_TITLE%]")
-        Me.cboTags.Items.Add("[%META_DESCRIPTION%]")
-        Me.cboTags.Items.Add("[%META_KEYWORDS%]")
-        Me.cboTags.Items.Add("[%ARTICLE_TEXT%]")
-        Me.cboTags.Items.Add("[%RELATED_LINKS%]")
-        Me.cboTags.Items.Add("[%GOOGLE_ADUNIT1%]")
-        Me.cboTags.Items.Add("[%GOOGLE_ADUNIT2%]")
-        Me.cboTags.Items.Add("[%GOOGLE_ADUNIT3%]")
-        Me.cboTags.Items.Add("[%GOOGLE_SEARCH%]")
-        Me.cboTags.Items.Add("[%PROJECT_NAME%]")
-
-        ' These let an article template place the separate parts that [%ARTICLE_TEXT%] emits
-        ' together.
-        Me.cboTags.Items.Add("[%CUSTOM_TITLE%]")
-        Me.cboTags.Items.Add("[%CUSTOM_TEXT%]")
-        Me.cboTags.Items.Add("[%ARTICLE_TITLE%]")
-        Me.cboTags.Items.Add("[%ARTICLE_AUTHOR%]")
-        Me.cboTags.Items.Add("[%ARTICLE_BODY%]")
-
+        Me.cboTags.Items.AddRange(TemplateTags.ArticleTags)
         Me.cboTags.SelectedIndex = 0
     End Sub
 
@@ -85,41 +58,8 @@ Public Class frmTemplateEditor
     Private Sub SetDescription()
         ' With no selection CStr gives an empty string, no case matches, and the label keeps its
         ' previous text.
-        Dim tag As String = CStr(Me.cboTags.SelectedItem)
-        Select Case tag
-            Case "[%META_TITLE%]"
-                Me.lblDescription.Text = "In generated pages this tag will be replaced with page title"
-            Case "[%META_DESCRIPTION%]"
-                Me.lblDescription.Text = "In generated pages this tag will be replaced with page description"
-            Case "[%META_KEYWORDS%]"
-                Me.lblDescription.Text = "In generated pages this tag will be replaced with page/article keywords"
-            Case "[%ARTICLES_INDEX%]"
-                Me.lblDescription.Text = "In generated pages this tag will be replaced with list of articles"
-            Case "[%ARTICLE_TEXT%]"
-                Me.lblDescription.Text = "In generated pages this tag will be replaced with article text together with article title,author name, custom title and custom text"
-            Case "[%RELATED_LINKS%]"
-                Me.lblDescription.Text = "In generated pages this tag will be replaced with links to other articles in same project"
-            Case "[%GOOGLE_ADUNIT1%]"
-                Me.lblDescription.Text = "In generated pages this tag will be replaced with code of Google AdSense for content"
-            Case "[%GOOGLE_ADUNIT2%]"
-                Me.lblDescription.Text = "In generated pages this tag will be replaced with code of Google AdSense for content"
-            Case "[%GOOGLE_ADUNIT3%]"
-                Me.lblDescription.Text = "In generated pages this tag will be replaced with code of Google AdSense for content"
-            Case "[%GOOGLE_SEARCH%]"
-                Me.lblDescription.Text = "In generated pages this tag will be replaced with code of Google AdSense for search"
-            Case "[%PROJECT_NAME%]"
-                Me.lblDescription.Text = "In generated pages this tag will be replaced with project name"
-            Case "[%CUSTOM_TITLE%]"
-                Me.lblDescription.Text = "In generated pages this tag will be replaced with custom title if it is used"
-            Case "[%CUSTOM_TEXT%]"
-                Me.lblDescription.Text = "In generated pages this tag will be replaced with custom text if it is used"
-            Case "[%ARTICLE_TITLE%]"
-                Me.lblDescription.Text = "In generated pages this tag will be replaced with article title"
-            Case "[%ARTICLE_AUTHOR%]"
-                Me.lblDescription.Text = "In generated pages this tag will be replaced with name of article author"
-            Case "[%ARTICLE_BODY%]"
-                Me.lblDescription.Text = "In generated pages this tag will be replaced with article text"
-        End Select
+        Dim description As String = TemplateTags.Description(CStr(Me.cboTags.SelectedItem))
+        If description IsNot Nothing Then Me.lblDescription.Text = description
     End Sub
 
     Private Sub btnInsert_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnInsert.Click

@@ -1,0 +1,42 @@
+Partial Class frmViewArticle
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    Protected Overloads Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing Then
+            If Not (components Is Nothing) Then
+                components.Dispose()
+            End If
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    Friend WithEvents AxWebBrowser1 As AxSHDocVw.AxWebBrowser
+    <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
+        Me.AxWebBrowser1 = New AxSHDocVw.AxWebBrowser
+        CType(Me.AxWebBrowser1, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.SuspendLayout()
+        '
+        'AxWebBrowser1
+        '
+        Me.AxWebBrowser1.ContainingControl = Me
+        Me.AxWebBrowser1.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.AxWebBrowser1.Name = "AxWebBrowser1"
+        Me.AxWebBrowser1.TabIndex = 0
+        '
+        'frmViewArticle
+        '
+        Me.AutoScaleBaseSize = New System.Drawing.Size(5, 13)
+        Me.ClientSize = New System.Drawing.Size(640, 480)
+        Me.Controls.Add(Me.AxWebBrowser1)
+        Me.Name = "frmViewArticle"
+        Me.Text = "View Article"
+        CType(Me.AxWebBrowser1, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.ResumeLayout(False)
+
+    End Sub
+
+End Class
