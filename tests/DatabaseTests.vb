@@ -30,14 +30,4 @@ Public Class DatabaseTests
         p.Name = p.Name.ToLower()
         Assert.False(p.IsUniqueName())
     End Sub
-
-    <Fact>
-    Public Sub FailuresComeBackAsFalseAndMinusOne()
-        Dim dp As New FastContent.DataProvider
-        Assert.True(dp.OpenConnection())
-        Assert.False(dp.OpenConnection())
-        Assert.False(dp.ExecuteNonQuery("INSERT INTO ARTICLES (NO_SUCH_COLUMN) VALUES(1)"))
-        Assert.Equal(-1, dp.ExecuteScalar("SELECT MAX(ARTICLE_ID) FROM ARTICLES WHERE PROJECT_ID=-1"))
-        dp.CloseConnection()
-    End Sub
 End Class

@@ -6,10 +6,11 @@ Public Class FormsBTests
     <Fact>
     Public Sub RotationLinksPointAtEachRetrievedArticlesPage()
         Dim dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "fc_rotation")
+        Dim name As String = "Rotation " & Guid.NewGuid().ToString()
         Dim dp As New FastContent.DataProvider
         dp.OpenConnection()
-        dp.ExecuteNonQuery("INSERT INTO PROJECTS (PROJECT_NAME, SAVE_PATH, EXTENSION, WEBSITE_URL) VALUES ('Rotation Test', '" & dir & "', '.htm', 'http://example.com')")
-        Dim id As Integer = dp.ExecuteScalar("SELECT MAX(PROJECT_ID) FROM PROJECTS")
+        dp.ExecuteNonQuery("INSERT INTO PROJECTS (PROJECT_NAME, SAVE_PATH, EXTENSION, WEBSITE_URL) VALUES (?, ?, '.htm', 'http://example.com')", name, dir)
+        Dim id As Integer = dp.ExecuteScalar("SELECT PROJECT_ID FROM PROJECTS WHERE PROJECT_NAME='" & name & "'")
         dp.ExecuteNonQuery("INSERT INTO ARTICLES (PROJECT_ID, HEADLINE, RETRIVED, RANKING) VALUES (" & id & ", 'Second: B', 1, 2)")
         dp.ExecuteNonQuery("INSERT INTO ARTICLES (PROJECT_ID, HEADLINE, RETRIVED, RANKING) VALUES (" & id & ", 'Tips & Tricks', 1, 1)")
         dp.ExecuteNonQuery("INSERT INTO ARTICLES (PROJECT_ID, HEADLINE, RETRIVED, RANKING) VALUES (" & id & ", 'Not fetched', 0, 0)")
@@ -19,7 +20,7 @@ Public Class FormsBTests
         frm.Show()
         Dim file As String = frm.WriteLinks()
         frm.Close()
-        Assert.Equal(dir & "/Rotation_Test_links.txt", file)
+        Assert.Equal(dir & "/" & name.Replace(" ", "_") & "_links.txt", file)
         Assert.Equal(New String() {"<A HREF=""http://example.com/tips-tricks.htm"">Tips & Tricks</A>", _
                                    "<A HREF=""http://example.com/second-b.htm"">Second: B</A>"}, IO.File.ReadAllLines(file))
     End Sub

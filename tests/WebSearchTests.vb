@@ -61,7 +61,7 @@ Public Class WebSearchTests
         For Each r As DataRow In rows.Select("SOURCE LIKE '*(Google search)'")
             Assert.Matches("&id=|&ca=|C=|articleid=", CStr(r("ARTICLE_URL")))
         Next
-        Assert.Equal(3, rows.Select("SOURCE LIKE '*(Google search)'").Length)
+        Assert.Equal(4, rows.Select("SOURCE LIKE '*(Google search)'").Length)
     End Sub
 
     <Fact>

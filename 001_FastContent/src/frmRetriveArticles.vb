@@ -257,6 +257,7 @@ Public Class frmRetriveArticles
             Try
                 objReader = New StreamReader(objResponse.GetResponseStream())
                 strData = objReader.ReadToEnd()
+                objReader.Close()
             Catch ex As Exception
                 MsgBox(ex.ToString, MsgBoxStyle.Critical)
                 Return False

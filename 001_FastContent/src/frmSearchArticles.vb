@@ -455,6 +455,7 @@ Public Class frmSearchArticles
         Try
             reader = New StreamReader(response.GetResponseStream)
             content = reader.ReadToEnd()
+            reader.Close()
             ' strData is replaced only after the whole body is read. On any failure it keeps the
             ' previous page and the method returns False.
             strData = content

@@ -1,3 +1,4 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmTempleateTags
     Inherits ChildForm
 
@@ -41,7 +42,7 @@ Partial Class frmTempleateTags
         'lvSitemapTags
         '
         Me.lvSitemapTags.Columns.Add("Tag", 160)
-        Me.lvSitemapTags.Columns.Add("Description", 600)
+        Me.lvSitemapTags.Columns.Add("Description", 800)
         Me.lvSitemapTags.FullRowSelect = True
         Me.lvSitemapTags.Location = New System.Drawing.Point(8, 24)
         Me.lvSitemapTags.Name = "lvSitemapTags"
@@ -60,7 +61,7 @@ Partial Class frmTempleateTags
         'lvArticleTags
         '
         Me.lvArticleTags.Columns.Add("Tag", 160)
-        Me.lvArticleTags.Columns.Add("Description", 600)
+        Me.lvArticleTags.Columns.Add("Description", 800)
         Me.lvArticleTags.FullRowSelect = True
         Me.lvArticleTags.Location = New System.Drawing.Point(8, 232)
         Me.lvArticleTags.Name = "lvArticleTags"

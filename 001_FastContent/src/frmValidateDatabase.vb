@@ -35,15 +35,13 @@ Public Class frmValidateDatabase
                 lstResult.Items.Add("Table " & table & ": missing, " & IIf(dp.ExecuteNonQuery(statement.Trim), "created", "could not be created"))
                 Continue For
             End If
-            lstResult.Items.Add("Table " & table & ": OK")
+            lstResult.Items.Add("Table " & table & ": found")
             For i = 1 To lines.Length - 1
                 line = lines(i).Trim.TrimEnd(","c)
                 If line = ")" OrElse line = "" Then Continue For
                 column = line.Split(" "c)(0)
-                If dp.ExecuteCheckFieldQuery("SELECT " & column & " FROM " & table & " WHERE 1=0") Then
-                    lstResult.Items.Add("    " & column & ": OK")
-                Else
-                    lstResult.Items.Add("    " & column & ": missing, " & IIf(dp.ExecuteNonQuery("ALTER TABLE " & table & " ADD COLUMN " & line), "added", "could not be added"))
+                If Not dp.ExecuteCheckFieldQuery("SELECT " & column & " FROM " & table & " WHERE 1=0") Then
+                    lstResult.Items.Add("    Column " & column & ": missing, " & IIf(dp.ExecuteNonQuery("ALTER TABLE " & table & " ADD COLUMN " & line), "added", "could not be added"))
                 End If
             Next
         Next

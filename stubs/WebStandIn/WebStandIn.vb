@@ -2,7 +2,8 @@
 ' directories IdeaMarketers, EZineArticles, ArticleHub, ISnare, GoArticles and ContentDesk, and
 ' Google's SOAP Search API (http://api.google.com/search/beta2). The program reaches it through
 ' http_proxy=http://127.0.0.1:<port>/, so each request line carries the original address.
-' Usage: mono WebStandIn.exe <port>. The articles are the files in articles\, one per site.
+' Usage: mono WebStandIn.exe <port> [delay]. The articles are the files in articles\, one per site;
+' delay (milliseconds before each answer) lets a search run long enough to be stopped by hand.
 Imports System.IO
 Imports System.Net
 Imports System.Net.Sockets
@@ -29,6 +30,7 @@ Module WebStandIn
 
     ' The articles, and for each site its home page, which lists the site's titles.
     Dim Pages As New List(Of Page)
+    Dim Delay As Integer
 
     Sub Main(ByVal args() As String)
         Dim id As Integer = 100
@@ -49,6 +51,7 @@ Module WebStandIn
             home.Paragraphs = titles.ToArray()
             Pages.Add(home)
         Next
+        If args.Length > 1 Then Delay = CInt(args(1))
         Dim listener As New TcpListener(IPAddress.Loopback, CInt(args(0)))
         listener.Start()
         Console.WriteLine("WebStandIn: " & Pages.Count & " pages, listening on 127.0.0.1:" & args(0))
@@ -112,6 +115,7 @@ Module WebStandIn
         Dim contentType As String = "text/html; charset=utf-8"
         Dim reply As String = Answer(method, New Uri(target), Encoding.UTF8.GetString(body), status, contentType)
         Dim bytes() As Byte = Encoding.UTF8.GetBytes(reply)
+        Threading.Thread.Sleep(Delay)
         Send(stream, "HTTP/1.1 " & status & vbCrLf & "Content-Type: " & contentType & vbCrLf & "Content-Length: " & bytes.Length & vbCrLf & "Connection: close" & vbCrLf & vbCrLf)
         stream.Write(bytes, 0, bytes.Length)
     End Sub
