@@ -30,4 +30,18 @@ Public Class DatabaseTests
         p.Name = p.Name.ToLower()
         Assert.False(p.IsUniqueName())
     End Sub
+
+    ' Each failure is logged, and the log shows it to the user.
+    <Fact>
+    Public Sub FailuresComeBackAsFalseAndMinusOne()
+        Using dialogs As New ExceptionDialogs
+            Dim dp As New FastContent.DataProvider
+            Assert.True(dp.OpenConnection())
+            Assert.False(dp.OpenConnection())
+            Assert.False(dp.ExecuteNonQuery("UPDATE NO_SUCH_TABLE SET X=1"))
+            Assert.Equal(-1, dp.ExecuteScalar("SELECT MAX(RANKING) FROM ARTICLES WHERE PROJECT_ID=-5"))
+            dp.CloseConnection()
+            Assert.Equal(3, dialogs.Closed)
+        End Using
+    End Sub
 End Class

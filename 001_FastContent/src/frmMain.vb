@@ -165,8 +165,9 @@ Public Class frmMain
         CloseAllWindows()
         frm.MdiParent = Me
         frm.FormBorderStyle = FormBorderStyle.FixedSingle
-        frm.WindowState = FormWindowState.Maximized
         frm.Show()
+        ' Maximized after Show: under Mono, maximizing first moves anchored controls too far.
+        frm.WindowState = FormWindowState.Maximized
     End Sub
     Private Sub CloseAllWindows()
         Dim i As Integer
