@@ -34,14 +34,14 @@ Public Class DatabaseTests
     ' Each failure is logged, and the log shows it to the user.
     <Fact>
     Public Sub FailuresComeBackAsFalseAndMinusOne()
-        Using dialogs As New ExceptionDialogs
+        Using dialogs As New Dialogs
             Dim dp As New FastContent.DataProvider
             Assert.True(dp.OpenConnection())
             Assert.False(dp.OpenConnection())
             Assert.False(dp.ExecuteNonQuery("UPDATE NO_SUCH_TABLE SET X=1"))
             Assert.Equal(-1, dp.ExecuteScalar("SELECT MAX(RANKING) FROM ARTICLES WHERE PROJECT_ID=-5"))
             dp.CloseConnection()
-            Assert.Equal(3, dialogs.Closed)
+            Assert.Equal(3, dialogs.Shown.Count)
         End Using
     End Sub
 End Class

@@ -1,14 +1,19 @@
+Imports System.Reflection
+
 ' Forms built on two threads at once crash Mono's drawing, so the test classes run one at a time.
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
-''' Closes the exception dialog that Logger shows for a logged error, as the user would, so that
-''' error paths run unattended; tells how many it closed.
+''' Answers the modal dialogs a job opens while a test drives it, as the user would: a message box
+''' gets the button named Answer (else it is closed), the exception dialog is closed, and any other
+''' dialog goes to OnDialog (else it is closed). Shown keeps each one's text, in order.
 ''' </summary>
-Friend Class ExceptionDialogs
+Friend Class Dialogs
     Implements IDisposable
     Private WithEvents mTimer As New Timer With {.Interval = 50}
-    Public Closed As Integer
+    Public Answer As String = "OK"
+    Public OnDialog As Action(Of Form)
+    Public Shown As New List(Of String)
 
     Public Sub New()
         mTimer.Start()
@@ -16,11 +21,19 @@ Friend Class ExceptionDialogs
 
     Private Sub mTimer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles mTimer.Tick
         For Each frm As Form In Application.OpenForms
+            If Not frm.Modal OrElse Not frm.Visible Then Continue For
             If TypeOf frm Is FastContent.frmShowException Then
+                Shown.Add("Exception: " & CType(frm, FastContent.frmShowException).exep.Message)
                 frm.Close()
-                Closed += 1
-                Exit For
+            ElseIf frm.GetType().Name = "MessageBoxForm" Then
+                Shown.Add(CStr(frm.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(frm)))
+                Dim buttons() As Control = frm.Controls.Cast(Of Control).Where(Function(c) c.Text = Answer).ToArray()
+                If buttons.Length > 0 Then CType(buttons(0), Button).PerformClick() Else frm.Close()
+            Else
+                Shown.Add(frm.Name)
+                If OnDialog IsNot Nothing Then OnDialog(frm) Else frm.Close()
             End If
+            Exit For
         Next
     End Sub
 
