@@ -88,6 +88,13 @@ Namespace Global.System.Data.OleDb
             sql = Regex.Replace(sql, "\bMEMO\b", "TEXT", RegexOptions.IgnoreCase)
             sql = Regex.Replace(sql, "\bDEFAULT\s+Date\(\)", "DEFAULT (DATE())", RegexOptions.IgnoreCase)
             Dim t As String = ddl.Groups(2).Value
+            ' SQLite adds no column with a non-constant default: existing rows get today, new rows a trigger.
+            Dim today As Match = Regex.Match(sql, "ADD\s+COLUMN\s+(\w+).*(\s+DEFAULT \(DATE\(\)\))", RegexOptions.IgnoreCase)
+            If today.Success Then
+                Dim col As String = today.Groups(1).Value
+                sql = sql.Remove(today.Groups(2).Index, today.Groups(2).Length) & ";UPDATE " & t & " SET " & col & "=DATE();CREATE TRIGGER " & _
+                    t & "_" & col & "_D AFTER INSERT ON " & t & " WHEN NEW." & col & " IS NULL BEGIN UPDATE " & t & " SET " & col & "=DATE() WHERE rowid=NEW.rowid; END"
+            End If
             For Each c As Match In Regex.Matches(sql, "(\w+)\s+DATETIME\b", RegexOptions.IgnoreCase)
                 Dim col As String = c.Groups(1).Value
                 Dim body As String = " ON " & t & " BEGIN UPDATE " & t & " SET " & col & "=TODATE(" & col & ") WHERE rowid=NEW.rowid; END;"

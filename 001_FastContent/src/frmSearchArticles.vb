@@ -126,6 +126,9 @@ Public Class frmSearchArticles
         GetGoogleKey()
         mDP.CloseConnection()
         lblDemo.Visible = Not (mLicOk)
+        ' Under Mono a DataGrid with no data source throws when it loses the focus, so it starts
+        ' bound to an empty table.
+        DataGrid1.DataSource = CreateDataTable()
     End Sub
 
     Private Sub btnStart_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnStart.Click
