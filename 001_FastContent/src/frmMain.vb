@@ -165,8 +165,10 @@ Public Class frmMain
         CloseAllWindows()
         frm.MdiParent = Me
         frm.FormBorderStyle = FormBorderStyle.FixedSingle
+        ' Maximized after Show: under Mono, a form maximized before it is shown gets its anchored
+        ' controls moved too far.
+        frm.WindowState = FormWindowState.Normal
         frm.Show()
-        ' Maximized after Show: under Mono, maximizing first moves anchored controls too far.
         frm.WindowState = FormWindowState.Maximized
     End Sub
     Private Sub CloseAllWindows()
