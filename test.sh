@@ -5,13 +5,8 @@ cd "$(dirname "$0")"
 RUNNER=~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe
 rm -f "$(dirname "$RUNNER")/DB/FastContent.MDB"
 dotnet build tests/FastContent.Tests.vbproj -nologo -v q
-dotnet build stubs/WebStandIn/WebStandIn.vbproj -nologo -v q
-# The web stand-in answers the program's web addresses through http_proxy.
-mono stubs/WebStandIn/bin/Debug/net48/WebStandIn.exe 8752 &
-SERVER=$!
-trap 'kill $SERVER' EXIT
-for i in $(seq 50); do (echo > /dev/tcp/127.0.0.1/8752) 2>/dev/null && break; sleep 0.2; done
-export MONO_IOMAP=all http_proxy=http://127.0.0.1:8752/
+source stubs/WebStandIn/serve.sh
+export MONO_IOMAP=all
 set +e
 mono "$RUNNER" tests/bin/Debug/net48/FastContent.Tests.dll -noshadow | tee /tmp/fastcontent-tests.log
 set -e

@@ -139,11 +139,17 @@ Module WebStandIn
             Dim found = Pages.Where(Function(p) p.Host = url.Host AndAlso p.Id > 0 AndAlso Has(p.Title & " " & p.Text(), keyword)).ToList()
             Return ResultsPage(url.Host, found, If(query("StartRow") Is Nothing, 1, CInt(query("StartRow")) - 1))
         End If
-        For Each p As Page In Pages
-            If New Uri(p.Url).AbsoluteUri = url.AbsoluteUri Then Return PageHtml(p)
-        Next
+        Dim page As Page = PageAt(url.AbsoluteUri)
+        If page IsNot Nothing Then Return PageHtml(page)
         status = "404 Not Found"
         Return "<html><body><h1>Not Found</h1>" & HttpUtility.HtmlEncode(url.AbsoluteUri) & "</body></html>"
+    End Function
+
+    ' The page held for an address, or Nothing.
+    Function PageAt(ByVal address As String) As Page
+        Dim u As Uri = Nothing
+        If Not Uri.TryCreate(address, UriKind.Absolute, u) Then Return Nothing
+        Return Pages.FirstOrDefault(Function(p) New Uri(p.Url).AbsoluteUri = u.AbsoluteUri)
     End Function
 
     Function Has(ByVal text As String, ByVal phrase As String) As Boolean
@@ -239,7 +245,7 @@ Module WebStandIn
             status = "500 Internal Server Error"
             result = "<SOAP-ENV:Fault><faultcode>SOAP-ENV:Server</faultcode><faultstring>Invalid authorization key: " & arg("key") & "</faultstring></SOAP-ENV:Fault>"
         ElseIf call1.LocalName = "doGetCachedPage" Then
-            Dim page As Page = Pages.FirstOrDefault(Function(p) p.Url = arg("url"))
+            Dim page As Page = PageAt(arg("url"))
             Dim html As String = If(page Is Nothing, "<html><body>Your search - " & Enc(arg("url")) & " - did not match any documents.</body></html>", PageHtml(page))
             result = Reply("doGetCachedPage", "<return xsi:type=""xsd:base64Binary"">" & Convert.ToBase64String(Encoding.UTF8.GetBytes(html)) & "</return>")
         Else
