@@ -31,7 +31,7 @@ Public Class DatabaseTests
         Assert.False(p.IsUniqueName())
     End Sub
 
-    ' Each failure is logged, and the log shows it to the user.
+    ' Each failure is logged, and the log shows it to the user; MAX over no rows is no failure.
     <Fact>
     Public Sub FailuresComeBackAsFalseAndMinusOne()
         Using dialogs As New Dialogs
@@ -40,6 +40,7 @@ Public Class DatabaseTests
             Assert.False(dp.OpenConnection())
             Assert.False(dp.ExecuteNonQuery("UPDATE NO_SUCH_TABLE SET X=1"))
             Assert.Equal(-1, dp.ExecuteScalar("SELECT MAX(RANKING) FROM ARTICLES WHERE PROJECT_ID=-5"))
+            Assert.Equal(-1, dp.ExecuteScalar("SELECT MAX(X) FROM NO_SUCH_TABLE"))
             dp.CloseConnection()
             Assert.Equal(3, dialogs.Shown.Count)
         End Using

@@ -146,8 +146,8 @@ Public Class ProjectJobsTests
             Assert.Equal("Edited", Rows("SELECT HEADLINE FROM ARTICLES WHERE PROJECT_ID=" & p).Rows(0)(0))
             Ctl(f, "btnDelete").PerformClick()
             Assert.Equal(0, Rows("SELECT HEADLINE FROM ARTICLES WHERE PROJECT_ID=" & p).Rows.Count)
-            ' The first article of a project also shows the logged failure of MAX(RANKING) on no rows.
-            Assert.Equal(New String() {"New article is saved.", "Changes are saved.", "Article is deleted."}, d.Shown.Where(Function(s) Not s.StartsWith("Exception:")).ToArray())
+            ' The first article of a project has no MAX(RANKING) to follow, and that is no error.
+            Assert.Equal(New String() {"New article is saved.", "Changes are saved.", "Article is deleted."}, d.Shown.ToArray())
             f.Close()
         End Using
     End Sub
@@ -233,13 +233,16 @@ Public Class ProjectJobsTests
             Dim target As Integer = NewProject(Unique("Into"))
             Dim f As New FastContent.frmSearchLocal
             f.Show()
+            ' The user clicks from the grid into the search box before any search.
+            Ctl(f, "DataGrid1").Focus()
+            Ctl(f, "txtKeyword").Focus()
             Ctl(f, "txtKeyword").Text = word.Substring(0, 12).ToUpper()
             Ctl(f, "btnStart").PerformClick()
             Dim found As DataView = Ctl(f, "DataGrid1").DataSource
-            Assert.Equal(New String() {"Lower", "Upper"}, found.Cast(Of DataRowView).Select(Function(r) CStr(r("HEADLINE"))).OrderBy(Function(h) h).ToArray())
-            ' Under Mono the grid unchecks the first found row on Search; Check All sets them all again.
-            Ctl(f, "btnCheckAll").PerformClick()
-            found.Cast(Of DataRowView).First(Function(r) r("HEADLINE") = "Lower")("COPY") = False
+            Assert.Equal(New String() {"Upper", "Lower"}, found.Cast(Of DataRowView).Select(Function(r) CStr(r("HEADLINE"))).ToArray())
+            ' Every found row starts ticked, the first one too; the user unticks the second.
+            Assert.All(found.Cast(Of DataRowView), Sub(r) Assert.Equal(True, r("COPY")))
+            found(1)("COPY") = False
             d.OnDialog = ChooseProject(target)
             Ctl(f, "btnCopy").PerformClick()
             Dim until As Date = Date.Now.AddSeconds(20)
@@ -247,6 +250,7 @@ Public Class ProjectJobsTests
                 Application.DoEvents()
             End While
             Assert.Equal("Upper", Rows("SELECT HEADLINE FROM ARTICLES WHERE PROJECT_ID=" & target).Rows.Cast(Of DataRow).Single()(0))
+            Assert.Equal(New String() {"frmCopyTo", "Copying finished."}, d.Shown.ToArray())
             f.Close()
         End Using
     End Sub

@@ -29,7 +29,8 @@ Public Class WebSearchTests
         Return result
     End Function
 
-    Private Shared Function Search(ByVal keywords As String) As DataTable
+    ' Searches all directories; andThen, if given, goes on with the form before it is closed.
+    Private Shared Function Search(ByVal keywords As String, Optional ByVal andThen As Action(Of FastContent.frmSearchArticles) = Nothing) As DataTable
         Using f As New FastContent.frmSearchArticles
             Dim h As IntPtr = f.Handle ' the search ends with BeginInvoke
             f.Controls.Find("txtSearchTerm", True)(0).Text = keywords
@@ -40,7 +41,8 @@ Public Class WebSearchTests
             f.GetType().GetField("mGoogleKey", Flags).SetValue(f, "any key")
             f.GetType().GetField("returnOnly", Flags).SetValue(f, -1)
             Run(f, "ArticleSearch")
-            Return f.GetType().GetField("mDatatable", Flags).GetValue(f)
+            Search = f.GetType().GetField("mDatatable", Flags).GetValue(f)
+            If andThen IsNot Nothing Then andThen(f)
         End Using
     End Function
 
@@ -62,6 +64,32 @@ Public Class WebSearchTests
             Assert.Matches("&id=|&ca=|C=|articleid=", CStr(r("ARTICLE_URL")))
         Next
         Assert.Equal(4, rows.Select("SOURCE LIKE '*(Google search)'").Length)
+    End Sub
+
+    <Fact>
+    Public Sub AddSelectedStoresEveryTickedHeadlineTheFirstOneToo()
+        Dim dp As New FastContent.DataProvider
+        dp.OpenConnection()
+        dp.ExecuteNonQuery("INSERT INTO PROJECTS (PROJECT_NAME) VALUES (?)", Guid.NewGuid().ToString())
+        Dim p As Integer = dp.ExecuteScalar("SELECT MAX(PROJECT_ID) FROM PROJECTS")
+        dp.CloseConnection()
+        Dim titles As New List(Of String)
+        Using d As New Dialogs
+            Search("garden", Sub(f)
+                                 f.Project_id = p
+                                 f.Show()
+                                 Application.DoEvents() ' the grid is bound as the search queued it
+                                 Dim rows As DataTable = f.GetType().GetField("mDatatable", Flags).GetValue(f)
+                                 rows.Rows(1)("RETRIVE") = False ' the user unticks the second row
+                                 For Each r As DataRow In rows.Rows
+                                     If r("RETRIVE") Then titles.Add(r("TITLE"))
+                                 Next
+                                 CType(f.Controls.Find("Button2", True)(0), Button).PerformClick()
+                             End Sub)
+        End Using
+        Dim stored As DataTable = New FastContent.Article().GetArticlesForRetrival(p)
+        Assert.Equal(6, titles.Count)
+        Assert.Equal(titles.OrderBy(Function(t) t), stored.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("HEADLINE"))).OrderBy(Function(t) t))
     End Sub
 
     <Fact>

@@ -124,9 +124,10 @@ Public Class DataProvider
 
         Try
             ' The result is converted to Integer inside the Try. No row gives Nothing, which
-            ' converts to 0; a Null value such as MAX over an empty table fails the conversion and
-            ' returns -1.
-            Return cmd.ExecuteScalar
+            ' converts to 0; a Null value such as MAX over an empty table returns -1.
+            Dim result As Object = cmd.ExecuteScalar
+            If IsDBNull(result) Then Return -1
+            Return result
         Catch ex As Exception
             mLogger.WriteException(ex, SqlText)
             Return -1

@@ -283,7 +283,6 @@ Public Class frmMain
     Private Sub frmMain_Closing(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         If Not mLicOk Then
             ShowAboutForm()
-            Application.ExitThread()
         End If
     End Sub
 

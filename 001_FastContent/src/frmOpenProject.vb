@@ -38,6 +38,7 @@ Public Class frmOpenProject
     End Sub
 
     Private Sub lstProjects_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstProjects.DoubleClick
+        btnOpen.PerformClick()
     End Sub
 
     Private Sub OpenProject()

@@ -534,6 +534,7 @@ Public Class frmSearchArticles
         mDatatable.DefaultView.RowFilter = Nothing
         DataGrid1.DataSource = mDatatable
         If mDatatable.DefaultView.Count > 0 Then
+            CType(DataGrid1.TableStyles(0).GridColumnStyles("RETRIVE"), DataGridCheckBoxColumn).DropEdit()
             DataGrid1.Focus()
             ' Column 4 of the style is the Retrive check box, so the cursor starts on the first
             ' row's box.
@@ -580,7 +581,7 @@ Public Class frmSearchArticles
         TableStyle.GridColumnStyles.Add(TextColumn)
 
 
-        boolColumn = New DataGridBoolColumn()
+        boolColumn = New DataGridCheckBoxColumn()
         boolColumn.MappingName = "RETRIVE"
         boolColumn.HeaderText = "Retrive"
         boolColumn.AllowNull = False

@@ -34,6 +34,7 @@ Public Class frmSearchLocal
         DataGrid1.DataSource = dvArticles
         If dvArticles.Count > 0 Then
             CheckAll()
+            CType(DataGrid1.TableStyles(0).GridColumnStyles("COPY"), DataGridCheckBoxColumn).DropEdit()
             DataGrid1.Focus()
             ' Column 3 is the Copy checkbox, counting the hidden ARTICLE_ID column as column 0.
             DataGrid1.CurrentCell = New DataGridCell(0, 3)
@@ -44,6 +45,8 @@ Public Class frmSearchLocal
 
     Private Sub frmSearchLocal_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         mDP.OpenConnection()
+        ' As in Search for Articles: under Mono a grid with no data source throws on losing the focus.
+        DataGrid1.DataSource = New DataTable
     End Sub
 
     Private Sub frmSearchLocal_Closing(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
@@ -102,7 +105,7 @@ Public Class frmSearchLocal
         ''
         '' Define a column for Copy  
         ''
-        bcColumn = New DataGridBoolColumn
+        bcColumn = New DataGridCheckBoxColumn
         With bcColumn
             .MappingName = "COPY"
             .HeaderText = "Copy"

@@ -117,12 +117,12 @@ Module SystemInformation
 
         ' Try to access 9x/Me location
         xLocalMachine = Registry.LocalMachine
-        xSubKey = xLocalMachine.OpenSubKey(GetKeyFromString(sRegKeyPath9x), 0)
+        xSubKey = xLocalMachine.OpenSubKey(GetKeyFromString(sRegKeyPath9x), False)
         sKeyString = CType(xSubKey.GetValue(GetSubKeyFromString(sRegKeyPath9x), ""), String)
 
         ' Not found.  Try to access NT/XP location
         If sKeyString.Length = 0 Then
-            xSubKey = xLocalMachine.OpenSubKey(GetKeyFromString(sRegKeyPathNT), 0)
+            xSubKey = xLocalMachine.OpenSubKey(GetKeyFromString(sRegKeyPathNT), False)
             sKeyString = CType(xSubKey.GetValue(GetSubKeyFromString(sRegKeyPathNT), ""), String)
         End If
 

@@ -116,7 +116,8 @@ Module WebStandIn
         Dim reply As String = Answer(method, New Uri(target), Encoding.UTF8.GetString(body), status, contentType)
         Dim bytes() As Byte = Encoding.UTF8.GetBytes(reply)
         Threading.Thread.Sleep(Delay)
-        Send(stream, "HTTP/1.1 " & status & vbCrLf & "Content-Type: " & contentType & vbCrLf & "Content-Length: " & bytes.Length & vbCrLf & "Connection: close" & vbCrLf & vbCrLf)
+        ' Answered as the proxy it is: Mono reads Proxy-Connection, not Connection, on a proxied request.
+        Send(stream, "HTTP/1.1 " & status & vbCrLf & "Content-Type: " & contentType & vbCrLf & "Content-Length: " & bytes.Length & vbCrLf & "Connection: close" & vbCrLf & "Proxy-Connection: close" & vbCrLf & vbCrLf)
         stream.Write(bytes, 0, bytes.Length)
     End Sub
 
