@@ -99,7 +99,8 @@ Public Class ProjectJobsTests
             Assert.Equal(0, Rows("SELECT PROJECT_ID FROM PROJECTS WHERE PROJECT_ID=" & gone).Rows.Count)
             Assert.Equal(0, Rows("SELECT ARTICLE_ID FROM ARTICLES WHERE PROJECT_ID=" & gone).Rows.Count)
             Pick(f, keptId)
-            Ctl(f, "btnOpen").PerformClick()
+            ' The user double-clicks the project, which opens it as the Open buttons do.
+            GetType(Control).GetMethod("OnDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Ctl(f, "lstProjects"), {EventArgs.Empty})
             Assert.Equal(keptId, m.ActiveProjectId)
             Assert.Equal(kept, m.ActiveProject)
             m.Dispose()

@@ -713,7 +713,7 @@ Partial Class frmEditArticles
         '
         'frmEditArticles
         '
-        Me.AutoScaleBaseSize = New System.Drawing.Size(5, 13)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
         Me.ClientSize = New System.Drawing.Size(712, 549)
         Me.Controls.Add(Me.MainTab)
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
