@@ -148,7 +148,6 @@ Partial Class frmAbout
         '
         Me.AutoScaleBaseSize = New System.Drawing.Size(5, 13)
         Me.ClientSize = New System.Drawing.Size(378, 359)
-        Me.ControlBox = False
         Me.Controls.Add(Me.GroupBox1)
         Me.Controls.Add(Me.Button3)
         Me.Controls.Add(Me.Button2)
@@ -158,6 +157,7 @@ Partial Class frmAbout
         Me.Name = "frmAbout"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
         Me.Text = "About"
+        Me.ControlBox = False
         Me.GroupBox1.ResumeLayout(False)
         Me.ResumeLayout(False)
 
