@@ -11,6 +11,7 @@ Namespace Global.System.Windows.Forms.Design
         End Enum
 
         <Flags()> Protected Enum FolderBrowserStyles
+            RestrictToFilesystem = 1
             BrowseForEverything = 16384
         End Enum
 

@@ -18,6 +18,9 @@ Public Class DatabaseTests
         Dim rows As DataTable = a.GetArticlesForRSS(p.Project_id)
         Assert.Equal(New Date(2024, 2, 3), rows.Rows(0)("ARTICLE_DATE"))
         Assert.Equal(Date.Today, rows.Rows(1)("PUBLISHED_DATE"))
+        ' Deleting the article last inserted leaves the project's other one.
+        Assert.True(a.Delete())
+        Assert.Equal(New Date(2023, 12, 1), a.GetArticlesForRSS(p.Project_id).Rows.Cast(Of DataRow).Single()("ARTICLE_DATE"))
         Assert.True(p.Delete())
         Assert.Equal(0, a.GetArticlesForRSS(p.Project_id).Rows.Count)
     End Sub

@@ -27,6 +27,15 @@ Public Class GallaTixTests
         Assert.Equal(1, lic.UsedTimes)
     End Sub
 
+    ' A random key of digits uses every digit, and keys made one after another differ.
+    <Fact>
+    Public Sub RandomKeysUseEveryDigit()
+        Dim generate As Reflection.MethodInfo = GetType(GallaTix.GallaTix).Assembly.GetType("GallaTix.PublicFunctions").GetMethod("GenerateRandomKey")
+        Dim keys() As String = Enumerable.Range(1, 20).Select(Function(i) CStr(generate.Invoke(Nothing, New Object() {10}))).ToArray()
+        Assert.Equal(10, String.Concat(keys).Distinct().Count())
+        Assert.Equal(20, keys.Distinct().Count())
+    End Sub
+
     <Fact>
     Public Sub WrongActivationKeyIsRefusedAndCleared()
         Dim lic As GallaTix.GallaTix = NewLicence()

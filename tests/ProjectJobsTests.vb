@@ -142,11 +142,15 @@ Public Class ProjectJobsTests
             Ctl(f, "txtArticle").Text = "Body"
             Ctl(f, "btnSave").PerformClick()
             Assert.Equal("Added", Rows("SELECT HEADLINE FROM ARTICLES WHERE PROJECT_ID=" & p).Rows(0)(0))
+            Ctl(f, "btnViewSourceArticle").PerformClick() ' an article added here has no source to show
             Ctl(f, "txtTitle").Text = "Edited"
             Ctl(f, "btnSave").PerformClick()
             Assert.Equal("Edited", Rows("SELECT HEADLINE FROM ARTICLES WHERE PROJECT_ID=" & p).Rows(0)(0))
             Ctl(f, "btnDelete").PerformClick()
             Assert.Equal(0, Rows("SELECT HEADLINE FROM ARTICLES WHERE PROJECT_ID=" & p).Rows.Count)
+            ' With no article left there is nothing to copy.
+            d.OnDialog = ChooseProject(NewProject(Unique("Target")))
+            Ctl(f, "btnCopy").PerformClick()
             ' The first article of a project has no MAX(RANKING) to follow, and that is no error.
             Assert.Equal(New String() {"New article is saved.", "Changes are saved.", "Article is deleted."}, d.Shown.ToArray())
             f.Close()
@@ -178,6 +182,14 @@ Public Class ProjectJobsTests
             Ctl(f, "cboSortFields").SelectedItem = "RANKING"
             Ctl(f, "rbAsc").Checked = True
             Ctl(f, "btnSort").PerformClick()
+            ' Find compares as text, so any text may be looked for by id; by title it goes to C.
+            Ctl(f, "cboFindFields").SelectedItem = "ARTICLE ID"
+            Ctl(f, "txtFindValue").Text = "abc"
+            Ctl(f, "btnFind").PerformClick()
+            Ctl(f, "cboFindFields").SelectedItem = "TITLE"
+            Ctl(f, "txtFindValue").Text = "C"
+            Ctl(f, "btnFind").PerformClick()
+            Assert.Equal(2, Ctl(f, "dgArticles").CurrentRowIndex)
             Ctl(f, "dgArticles").CurrentRowIndex = 1
             Ctl(f, "Button9").PerformClick() ' B up
             Ctl(f, "dgArticles").CurrentRowIndex = 1
@@ -245,14 +257,20 @@ Public Class ProjectJobsTests
             Assert.All(found.Cast(Of DataRowView), Sub(r) Assert.Equal(True, r("COPY")))
             found(1)("COPY") = False
             d.OnDialog = ChooseProject(target)
+            d.Watch(f)
             Ctl(f, "btnCopy").PerformClick()
-            Dim until As Date = Date.Now.AddSeconds(20)
-            While Not d.Shown.Contains("Copying finished.") AndAlso Date.Now < until
-                Application.DoEvents()
-            End While
+            Dialogs.PumpUntil(Function() d.Shown.Contains("Copying finished."))
             Assert.Equal("Upper", Rows("SELECT HEADLINE FROM ARTICLES WHERE PROJECT_ID=" & target).Rows.Cast(Of DataRow).Single()(0))
             Assert.Equal(New String() {"frmCopyTo", "Copying finished."}, d.Shown.ToArray())
+            Assert.Empty(d.OffThread) ' the copy's worker changes the window on its own thread only
+            ' Closing the window while a copy runs leaves the copy to finish.
+            Dim other As Integer = NewProject(Unique("Other"))
+            d.OnDialog = ChooseProject(other)
+            Ctl(f, "btnCopy").PerformClick()
             f.Close()
+            Dialogs.PumpUntil(Function() d.Shown.Count = 4)
+            Assert.Equal(New String() {"frmCopyTo", "Copying finished."}, d.Shown.Skip(2))
+            Assert.Equal("Upper", Rows("SELECT HEADLINE FROM ARTICLES WHERE PROJECT_ID=" & other).Rows.Cast(Of DataRow).Single()(0))
         End Using
     End Sub
 

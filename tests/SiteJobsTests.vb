@@ -31,14 +31,12 @@ Public Class SiteJobsTests
         CType(Find(f, name), Button).PerformClick()
     End Sub
 
-    ' The generators end on a worker thread with a message box: pump until it has been answered.
-    Private Shared Sub WaitFor(ByVal d As Dialogs, ByVal text As String)
-        Dim until As Date = Date.Now.AddSeconds(30)
-        While Not d.Shown.Any(Function(s) s.StartsWith(text)) AndAlso Date.Now < until
-            Application.DoEvents()
-            Threading.Thread.Sleep(20)
-        End While
+    ' The generators run on a worker thread, which ends with a message box and enables Generate
+    ' again: pump until both, then check that the window changed on its own thread only.
+    Private Shared Sub WaitFor(ByVal d As Dialogs, ByVal text As String, ByVal f As Form)
+        Dialogs.PumpUntil(Function() d.Shown.Any(Function(s) s.StartsWith(text)) AndAlso Find(f, "Button1").Enabled)
         Assert.Contains(d.Shown, Function(s) s.StartsWith(text))
+        Assert.Empty(d.OffThread)
     End Sub
 
     <Fact>
@@ -53,8 +51,13 @@ Public Class SiteJobsTests
             Find(f, "txtArticleTempleate").Text = Path.Combine(Here, "Templates/viewarticle.htm")
             Find(f, "txtSavePath").Text = dir
             Find(f, "txtArticlesOnIndexPage").Text = "2"
+            Find(f, "txtRelatedLinks").Text = ""
             Click(f, "Button1")
-            WaitFor(d, "Pages are created !!!")
+            Assert.Equal("Please enter the number of related links !!!", d.Shown.Single())
+            Find(f, "txtRelatedLinks").Text = "5"
+            d.Watch(f)
+            Click(f, "Button1")
+            WaitFor(d, "Pages are created !!!", f)
             f.Close()
         End Using
         Assert.Contains("<A HREF=""garden-tip-2.htm""><H1>Garden Tip 2</H1></A>", File.ReadAllText(dir & "/articles1.htm"))
@@ -80,8 +83,9 @@ Public Class SiteJobsTests
             Find(f, "txtRssTitle").Text = "Garden feed"
             Find(f, "txtRSS_Description").Text = "Tips"
             Find(f, "txtSavePath").Text = dir
+            d.Watch(f)
             Click(f, "Button1")
-            WaitFor(d, "Do you want to preview created feed?")
+            WaitFor(d, "Do you want to preview created feed?", f)
             f.Close()
         End Using
         Dim feed As String = File.ReadAllText(dir & "/" & name.Replace(" ", "_") & ".xml")
@@ -95,9 +99,14 @@ Public Class SiteJobsTests
     <Fact>
     Public Sub TemplateEditorSavesTheInsertedTag()
         Dim file As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString() & ".htm")
-        Using d As New Dialogs
+        Using d As New Dialogs With {.Answer = "Yes"}
+            Dim cancel As Boolean = False
             d.OnDialog = Sub(dlg As Form)
-                             ' Mono's file dialog: its file name box and its Save button.
+                             If cancel Then
+                                 dlg.Close()
+                                 Return
+                             End If
+                             ' Mono's file dialog: its file name box and its Save or Open button.
                              dlg.Controls.OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = file
                              CType(dlg.AcceptButton, Button).PerformClick()
                          End Sub
@@ -109,10 +118,18 @@ Public Class SiteJobsTests
             CType(Find(f, "cboTags"), ComboBox).SelectedItem = "[%ARTICLES_INDEX%]"
             Click(f, "btnInsert")
             Click(f, "btnSaveAs")
-            f.Close()
             Assert.Contains("File is saved.", d.Shown)
+            Assert.Equal("<BODY>[%ARTICLES_INDEX%]</BODY>", IO.File.ReadAllText(file))
+            ' The user opens the file, edits it, opens again but cancels, and saves the edit.
+            Click(f, "btnOpen")
+            text.Text &= "<BR>"
+            cancel = True
+            Click(f, "btnOpen")
+            Click(f, "btnSave")
+            f.Close()
+            Assert.Contains("Changes are saved.", d.Shown)
         End Using
-        Assert.Equal("<BODY>[%ARTICLES_INDEX%]</BODY>", IO.File.ReadAllText(file))
+        Assert.Equal("<BODY>[%ARTICLES_INDEX%]</BODY><BR>", IO.File.ReadAllText(file))
     End Sub
 
     ' Restore puts back the very file just backed up, so the other tests' database is unchanged.
@@ -125,15 +142,27 @@ Public Class SiteJobsTests
             b.Show()
             Find(b, "txtSavePath").Text = dir
             Click(b, "Button1")
-            b.Close()
             Assert.Equal(File.ReadAllBytes(Path.Combine(Application.StartupPath, "DB/FastContent.MDB")), File.ReadAllBytes(backup))
+            ' While the file it copies from is locked, backup and restore each say why they failed,
+            ' and their buttons work again.
+            Dim r As New FastContent.frmRestoreDatabase
+            r.Show()
+            Find(r, "txtSourcePath").Text = backup
+            Using locked As New FileStream(Path.Combine(Application.StartupPath, "DB/FastContent.MDB"), FileMode.Open, FileAccess.Read, FileShare.None)
+                Click(b, "Button1")
+            End Using
+            Using locked As New FileStream(backup, FileMode.Open, FileAccess.Read, FileShare.None)
+                Click(r, "Button1")
+            End Using
+            Assert.True(Find(b, "Button1").Enabled And Find(r, "Button1").Enabled)
+            Assert.Equal(3, d.Shown.Count)
+            Assert.All(d.Shown.Skip(1), Sub(s) Assert.Contains("FastContent.MDB", s))
+            b.Close()
             ' A project added after the backup is gone once the backup is restored.
             Dim p As New FastContent.Project
             p.Name = "Restore " & Guid.NewGuid().ToString()
             p.Insert()
             File.Copy(backup, dir & "/FastContent.txt")
-            Dim r As New FastContent.frmRestoreDatabase
-            r.Show()
             Find(r, "txtSourcePath").Text = dir & "/FastContent.txt"
             Click(r, "Button1")
             Assert.False(p.IsUniqueName())
@@ -141,8 +170,8 @@ Public Class SiteJobsTests
             Click(r, "Button1")
             r.Close()
             Assert.True(p.IsUniqueName())
-            Assert.Equal(New String() {"Backup created.", "Please select database MDB file !!!"}, d.Shown.Take(2))
-            Assert.StartsWith("Restore finished.", d.Shown(2))
+            Assert.Equal("Please select database MDB file !!!", d.Shown(3))
+            Assert.StartsWith("Restore finished.", d.Shown(4))
         End Using
     End Sub
 

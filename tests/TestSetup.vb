@@ -6,7 +6,8 @@ Imports System.Reflection
 ''' <summary>
 ''' Answers the modal dialogs a job opens while a test drives it, as the user would: a message box
 ''' gets the button named Answer (else it is closed), the exception dialog is closed, and any other
-''' dialog goes to OnDialog (else it is closed). Shown keeps each one's text, in order.
+''' dialog goes to OnDialog (else it is closed). Shown keeps each one's text, in order. OffThread
+''' names each dialog shown, and each watched control repainted, from a thread other than its form's.
 ''' </summary>
 Friend Class Dialogs
     Implements IDisposable
@@ -14,6 +15,7 @@ Friend Class Dialogs
     Public Answer As String = "OK"
     Public OnDialog As Action(Of Form)
     Public Shown As New List(Of String)
+    Public OffThread As New Concurrent.ConcurrentQueue(Of String)
 
     Public Sub New()
         mTimer.Start()
@@ -22,6 +24,7 @@ Friend Class Dialogs
     Private Sub mTimer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles mTimer.Tick
         For Each frm As Form In Application.OpenForms
             If Not frm.Modal OrElse Not frm.Visible Then Continue For
+            If frm.InvokeRequired Then OffThread.Enqueue(frm.Text)
             If TypeOf frm Is FastContent.frmShowException Then
                 Shown.Add("Exception: " & CType(frm, FastContent.frmShowException).exep.Message)
                 frm.Close()
@@ -35,6 +38,23 @@ Friend Class Dialogs
             End If
             Exit For
         Next
+    End Sub
+
+    ' Lets this thread go on with its messages until done holds, for at most a minute.
+    Public Shared Sub PumpUntil(ByVal done As Func(Of Boolean))
+        Dim until As Date = Date.Now.AddSeconds(60)
+        While Not done() AndAlso Date.Now < until
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        End While
+    End Sub
+
+    ' Watches a shown window and its controls for changes made from another thread.
+    Public Sub Watch(ByVal c As Control)
+        For Each child As Control In c.Controls
+            Watch(child)
+        Next
+        AddHandler c.Invalidated, Sub() If c.InvokeRequired Then OffThread.Enqueue(c.Name)
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose

@@ -10,8 +10,8 @@ Public Class WebSearchTests
     Private Shared ReadOnly AllSites() As String = {"IdeaMarketers.com", "EZineArticles.com", "ArticleHub.com", _
         "EZineArticles.com (Google search)", "ISnare.com (Google search)", "GoArticles.com (Google search)", "ContentDesk.com (Google search)"}
 
-    ' Runs the form's method on a worker thread, as the form does; a failed Google call is retried
-    ' forever, so a stand-in that cannot be reached ends the test here.
+    ' Runs the form's method on a worker thread, as the form does, while the form's thread goes on
+    ' with its messages; a stand-in that cannot be reached ends the test here.
     Private Shared Function Run(ByVal o As Object, ByVal method As String, ByVal ParamArray args() As Object) As Object
         Dim result As Object = Nothing
         Dim failure As Exception = Nothing
@@ -24,15 +24,18 @@ Public Class WebSearchTests
                             End Sub)
         t.IsBackground = True
         t.Start()
-        Assert.True(t.Join(60000), method & " did not finish: is http_proxy set to the web stand-in?")
+        Dialogs.PumpUntil(Function() Not t.IsAlive)
+        Assert.False(t.IsAlive, method & " did not finish: is http_proxy set to the web stand-in?")
         If failure IsNot Nothing Then Throw failure
         Return result
     End Function
 
-    ' Searches all directories; andThen, if given, goes on with the form before it is closed.
+    ' Searches all directories in the shown window, which only its own thread may change; andThen,
+    ' if given, goes on with the form before it is closed.
     Private Shared Function Search(ByVal keywords As String, Optional ByVal andThen As Action(Of FastContent.frmSearchArticles) = Nothing) As DataTable
-        Using f As New FastContent.frmSearchArticles
-            Dim h As IntPtr = f.Handle ' the search ends with BeginInvoke
+        Using d As New Dialogs, f As New FastContent.frmSearchArticles
+            f.Show() ' project 0 has no keywords: Dialogs answers the message
+            d.Watch(f)
             f.Controls.Find("txtSearchTerm", True)(0).Text = keywords
             Dim sites As CheckedListBox = f.Controls.Find("cboSites", True)(0)
             For Each s As String In AllSites
@@ -41,6 +44,7 @@ Public Class WebSearchTests
             f.GetType().GetField("mGoogleKey", Flags).SetValue(f, "any key")
             f.GetType().GetField("returnOnly", Flags).SetValue(f, -1)
             Run(f, "ArticleSearch")
+            Assert.Empty(d.OffThread)
             Search = f.GetType().GetField("mDatatable", Flags).GetValue(f)
             If andThen IsNot Nothing Then andThen(f)
         End Using
@@ -74,19 +78,16 @@ Public Class WebSearchTests
         Dim p As Integer = dp.ExecuteScalar("SELECT MAX(PROJECT_ID) FROM PROJECTS")
         dp.CloseConnection()
         Dim titles As New List(Of String)
-        Using d As New Dialogs
-            Search("garden", Sub(f)
-                                 f.Project_id = p
-                                 f.Show()
-                                 Application.DoEvents() ' the grid is bound as the search queued it
-                                 Dim rows As DataTable = f.GetType().GetField("mDatatable", Flags).GetValue(f)
-                                 rows.Rows(1)("RETRIVE") = False ' the user unticks the second row
-                                 For Each r As DataRow In rows.Rows
-                                     If r("RETRIVE") Then titles.Add(r("TITLE"))
-                                 Next
-                                 CType(f.Controls.Find("Button2", True)(0), Button).PerformClick()
-                             End Sub)
-        End Using
+        Search("garden", Sub(f)
+                             f.Project_id = p
+                             Application.DoEvents() ' the grid is bound as the search queued it
+                             Dim rows As DataTable = f.GetType().GetField("mDatatable", Flags).GetValue(f)
+                             rows.Rows(1)("RETRIVE") = False ' the user unticks the second row
+                             For Each r As DataRow In rows.Rows
+                                 If r("RETRIVE") Then titles.Add(r("TITLE"))
+                             Next
+                             CType(f.Controls.Find("Button2", True)(0), Button).PerformClick()
+                         End Sub)
         Dim stored As DataTable = New FastContent.Article().GetArticlesForRetrival(p)
         Assert.Equal(6, titles.Count)
         Assert.Equal(titles.OrderBy(Function(t) t), stored.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("HEADLINE"))).OrderBy(Function(t) t))
@@ -114,6 +115,41 @@ Public Class WebSearchTests
             End If
         Next
         Assert.Equal(7, rows.Rows.Count)
+        ' A cached page that Google keeps refusing (no key) is given up, not asked for forever.
+        f.GetType().GetField("mGoogleKey", Flags).SetValue(f, "")
+        Assert.False(Run(f, "RetriveArticle", rows.Select("SOURCE LIKE 'GoArticles*'")(0)("ARTICLE_URL"), True))
         f.Dispose()
+    End Sub
+
+    ' Start retrieves every marked article of the project on a worker thread, which changes the
+    ' window and shows its messages only through the window's own thread.
+    <Fact>
+    Public Sub RetriveStoresTheTextOfEachMarkedArticle()
+        Dim rows As DataTable = Search("garden")
+        Dim dp As New FastContent.DataProvider
+        dp.OpenConnection()
+        dp.ExecuteNonQuery("INSERT INTO PROJECTS (PROJECT_NAME) VALUES (?)", Guid.NewGuid().ToString())
+        Dim p As Integer = dp.ExecuteScalar("SELECT MAX(PROJECT_ID) FROM PROJECTS")
+        For Each r As DataRow In rows.Rows
+            Dim url As String = r("ARTICLE_URL")
+            If r("SOURCE") = "IdeaMarketers.com" Then url = "http://www.ideamarketers.com/library/" & url
+            If r("SOURCE") = "EZineArticles.com" Then url = "http://www.ezinearticles.com" & url
+            dp.ExecuteNonQuery("INSERT INTO ARTICLES (PROJECT_ID, HEADLINE, ARTICLE_URL, SOURCE, RETRIVED) VALUES (?, ?, ?, ?, 0)", p, r("TITLE"), url, r("SOURCE"))
+        Next
+        dp.CloseConnection()
+        Using d As New Dialogs
+            Dim f As New FastContent.frmRetriveArticles With {.Project_id = p}
+            f.Show()
+            f.GetType().GetField("mGoogleKey", Flags).SetValue(f, "any key")
+            d.Watch(f)
+            Dim start As Button = f.Controls.Find("Button1", True)(0)
+            start.PerformClick()
+            Dialogs.PumpUntil(Function() start.Enabled) ' Start is enabled again when the run ends
+            Assert.Equal(New String() {"Finished articles  retrieving."}, d.Shown.ToArray())
+            Assert.Empty(d.OffThread)
+            f.Close()
+        End Using
+        Assert.Equal(0, New FastContent.Article().GetArticlesForRetrival(p).Rows.Count)
+        Assert.Equal(7, New FastContent.Article().GetArticlesForPages(p).Rows.Cast(Of DataRow).Count(Function(r) CStr(r("ARTICLE_TEXT")).Contains("<p>")))
     End Sub
 End Class

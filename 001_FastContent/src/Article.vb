@@ -151,7 +151,7 @@ Public Function Delete() As Boolean
 
   Dim Return_Value As Boolean
   Dim sql As String = "DELETE FROM " & mTableName & " WHERE " & _
-                      "PROJECT_ID=" & mProject_id.ToString()
+                      "ARTICLE_ID=" & mArticle_id.ToString()
 
   Return_Value = mDataProvider.ExecuteNonQuery(sql)
   mDataProvider.CloseConnection()
@@ -161,7 +161,7 @@ End Function
 Public Function GetNextRanking(ByVal Project_id As Integer)
   Dim nextRank As Integer
 
-  Dim sql1 As String = "SELECT MAX(RANKING) FROM " & mTableName & " WHERE PROJECT_ID=" & mProject_id.ToString()
+  Dim sql1 As String = "SELECT MAX(RANKING) FROM " & mTableName & " WHERE PROJECT_ID=" & Project_id.ToString()
   ' A provider left by an earlier call is reused and opened again here.
   If mDataProvider Is Nothing Then
     mDataProvider = New DataProvider()

@@ -80,6 +80,15 @@ Public Class ChildForm
         RaiseEvent RefreshForm()
     End Sub
 
+    ''' <summary>
+    ''' A worker thread touches the form's controls and shows its messages through this: the action
+    ''' runs on the form's own thread, and the worker waits for it. Once the form's window is gone,
+    ''' the action runs where it is called.
+    ''' </summary>
+    Protected Sub OnFormThread(ByVal action As MethodInvoker)
+        If InvokeRequired AndAlso IsHandleCreated Then Invoke(action) Else action()
+    End Sub
+
 
 #End Region
 

@@ -186,6 +186,8 @@ Public Class DataGridPrint
         End If
         If _CurrentPrintRow = _DataRowCount And _CurrentPrintCol = 0 Then ev.HasMorePages = False Else ev.HasMorePages = True
 
+        MyBrush.Dispose()
+        dividerPen.Dispose()
     End Sub
 
 #End Region

@@ -96,7 +96,7 @@ Public Class DataGridTextBoxButtonColumn
         TB.Hide()
         myButton.Hide()
 
-        AddHandler Me.DataGridTableStyle.DataGrid.Scroll, AddressOf Me.HandleScroll
+        RemoveHandler Me.DataGridTableStyle.DataGrid.Scroll, AddressOf Me.HandleScroll
     End Sub
     Private Sub HandleScroll(ByVal sender As Object, ByVal e As EventArgs)
         If TB.Visible = True Then 'Hide textbox if we scroll

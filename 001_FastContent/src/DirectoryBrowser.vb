@@ -34,6 +34,8 @@ Public Class DirectoryBrowser
     Public Function ShowFolderBrowser() As DialogResult
         'Opens the Folder Browser Dialog
         oBrowser.Description = sDescription
+        ' Back to folders only, after any file browsing on this browser.
+        oBrowser.Style = FolderNameEditor.FolderBrowserStyles.RestrictToFilesystem
         oBrowser.StartLocation = FolderNameEditor.FolderBrowserFolder.MyComputer
 
         Dim InitResult As DialogResult = oBrowser.ShowDialog()
@@ -50,8 +52,7 @@ Public Class DirectoryBrowser
     Public Function ShowFileBrowser() As DialogResult
         'Opens the File Browser Dialog
         oBrowser.Description = sDescription
-        ' Style is set on the one shared browser and never reset, so once ShowFileBrowser has run,
-        ' later ShowFolderBrowser calls also browse for everything.
+        ' Style is set on the one shared browser; ShowFolderBrowser sets it back.
         oBrowser.Style = FolderNameEditor.FolderBrowserStyles.BrowseForEverything
         oBrowser.StartLocation = FolderNameEditor.FolderBrowserFolder.MyComputer
 

@@ -45,7 +45,8 @@ Public Class NoKeyPreviewDataGrid
     Protected Overrides Function ProcessDialogKey(ByVal keyData As System.Windows.Forms.Keys) As Boolean
         ' Letters and digits, for example Keys.A (65) giving "A", are reported unhandled. Other
         ' dialog keys such as Tab (9) or arrows are reported handled and so do nothing.
-        Dim test As Char = Chr(keyData) 'Convert to ASCII to test for Chars
+        ' Only the key code is converted: Shift, Ctrl and Alt bits would take it out of Chr's range.
+        Dim test As Char = Chr(keyData And Keys.KeyCode) 'Convert to ASCII to test for Chars
         If Char.IsLetterOrDigit(test) Then
             Return False
         Else

@@ -116,19 +116,19 @@ Public Class Project
         mDataProvider = New DataProvider
         mDataProvider.OpenConnection()
         Dim bRet As Boolean
-        ' Every step runs regardless of earlier failures, and bRet is overwritten each time, so
-        ' only the ProjectKeywords delete decides the result.
+        ' Every step runs regardless of earlier failures, and the result is True only when all of
+        ' them succeed.
         Dim sqlText As String = "DELETE FROM " & mTableName & " WHERE PROJECT_ID=" & mProject_id.ToString
         bRet = mDataProvider.ExecuteNonQuery(sqlText)
         sqlText = "DELETE FROM AdSenseCode WHERE PROJECT_ID=" & mProject_id.ToString
-        bRet = mDataProvider.ExecuteNonQuery(sqlText)
+        bRet = mDataProvider.ExecuteNonQuery(sqlText) And bRet
 
         'Delete Articles
         sqlText = "DELETE FROM ARTICLES WHERE PROJECT_ID=" & mProject_id.ToString
-        bRet = mDataProvider.ExecuteNonQuery(sqlText)
+        bRet = mDataProvider.ExecuteNonQuery(sqlText) And bRet
         'Delete Keywords
         sqlText = "DELETE FROM ProjectKeywords WHERE PROJECT_ID=" & mProject_id.ToString
-        bRet = mDataProvider.ExecuteNonQuery(sqlText)
+        bRet = mDataProvider.ExecuteNonQuery(sqlText) And bRet
 
         mDataProvider.CloseConnection()
         Return bRet

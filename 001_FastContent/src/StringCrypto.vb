@@ -105,9 +105,8 @@ Public Class StringCrypto
 
                 'Add read bytes to decrypted string
                 '***********************************************
-                For pc As Integer = 0 To bCount - 1
-                    Result &= Chr(EncryptedBytes(pc))
-                Next
+                ' The StreamWriter of EncryptString wrote the text as UTF-8.
+                Result = Encoding.UTF8.GetString(EncryptedBytes, 0, bCount)
                 '***********************************************
 
             Finally

@@ -29,8 +29,14 @@ Public Class frmBackupDatabase
             ' A path such as D:\Backups gives D:\Backups\FastContent.MDB. Any earlier backup with
             ' that name is overwritten.
             Dim dest As String = txtSavePath.Text & "\FastContent.MDB"
-            IO.File.Copy(src, dest, True)
-            MsgBox("Backup created.", MsgBoxStyle.Information)
+            ' A copy that fails, e.g. on a locked or read-only file, is reported and the button
+            ' works again.
+            Try
+                IO.File.Copy(src, dest, True)
+                MsgBox("Backup created.", MsgBoxStyle.Information)
+            Catch ex As Exception
+                MsgBox(ex.Message, MsgBoxStyle.Critical)
+            End Try
         Else
             MsgBox("Please select save path !!!", MsgBoxStyle.Exclamation)
         End If

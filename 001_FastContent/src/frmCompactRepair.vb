@@ -40,8 +40,13 @@ Public Class frmCompactRepair
             'create object and set reference
             Dim objJRO As Object = Activator.CreateInstance(Type.GetTypeFromProgID("JRO.JetEngine"))
 
+            ' The compacted copy is written beside the database, where the program may write; a
+            ' copy left by an earlier run is removed first, since CompactDatabase will not overwrite.
+            Dim tempFile As String = Path.ChangeExtension(mdwfilename, "tmp")
+            File.Delete(tempFile)
+
             'Set the parameters for the method
-            Dim args As Object() = New Object(1) {connectionString, "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=C:\tempdb.mdb;Jet OLEDB:Engine Type=5"}
+            Dim args As Object() = New Object(1) {connectionString, "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & tempFile & ";Jet OLEDB:Engine Type=5"}
 
             'Call the method to compact the data
             objJRO.GetType().InvokeMember("CompactDatabase", System.Reflection.BindingFlags.InvokeMethod, Nothing, objJRO, args)
@@ -49,7 +54,7 @@ Public Class frmCompactRepair
             'copy the compacted data to the source file
             File.Delete(mdwfilename)
             ' The original is deleted first because File.Move does not overwrite an existing file.
-            File.Move("C:\\tempdb.mdb", mdwfilename)
+            File.Move(tempFile, mdwfilename)
 
             'release object
             Marshal.ReleaseComObject(objJRO)

@@ -90,8 +90,12 @@ Partial Public Class frmCreateRSSFeed
 		StatusBarPanel1.Text = "Generating RSS Feed"
 		Dim tr As System.Threading.Thread
 		' GenerateFeed reads the fields assigned above, not the text boxes, so every field must be
-		' set before the thread starts.
-		tr = New System.Threading.Thread(AddressOf GenerateFeed)
+		' set before the thread starts; Generate stays disabled until it ends.
+		Button1.Enabled = False
+		tr = New System.Threading.Thread(Sub()
+			GenerateFeed()
+			OnFormThread(Sub() Button1.Enabled = True)
+		End Sub)
 		tr.Start()
 	End Sub
 
@@ -108,7 +112,7 @@ Partial Public Class frmCreateRSSFeed
 
 			For i = 0 To feedItemsNumber - 1
 				item = New Rss.RssItem()
-				ProgressBar1.PerformStep()
+				OnFormThread(Sub() ProgressBar1.PerformStep())
 				If selectRandom Then
 					' Stop once every row index has been used. Without this, the loop below could
 					' never find an unused index and would spin forever.
@@ -159,21 +163,23 @@ Partial Public Class frmCreateRSSFeed
 						Project_name.TrimEnd.Replace(" ", "_") & ".xml"
 			feed.Write(FileName)
 
-			MsgBox("Rss Feed is created file: " & FileName, MsgBoxStyle.Information)
-			StatusBarPanel1.Text = "Rss Feed is created file: " & FileName
+			OnFormThread(Sub() MsgBox("Rss Feed is created file: " & FileName, MsgBoxStyle.Information))
+			OnFormThread(Sub() StatusBarPanel1.Text = "Rss Feed is created file: " & FileName)
 			Dim mb As MsgBoxResult
-			mb = MsgBox("Do you want to preview created feed?", MsgBoxStyle.YesNo)
+			OnFormThread(Sub() mb = MsgBox("Do you want to preview created feed?", MsgBoxStyle.YesNo))
 			If mb = MsgBoxResult.Yes Then
-				Dim frmView As frmViewFeed
-				frmView = New frmViewFeed
-				frmView.FeedFileName = FileName
-				frmView.ShowDialog()
+				OnFormThread(Sub()
+					Dim frmView As frmViewFeed
+					frmView = New frmViewFeed
+					frmView.FeedFileName = FileName
+					frmView.ShowDialog()
+				End Sub)
 			End If
 
-			ProgressBar1.Value = 0
+			OnFormThread(Sub() ProgressBar1.Value = 0)
 		Else
-			MsgBox("There is no articles in this project !!!", MsgBoxStyle.Exclamation)
-			StatusBarPanel1.Text = ""
+			OnFormThread(Sub() MsgBox("There is no articles in this project !!!", MsgBoxStyle.Exclamation))
+			OnFormThread(Sub() StatusBarPanel1.Text = "")
 		End If
 	End Sub
 

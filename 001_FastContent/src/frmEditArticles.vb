@@ -224,15 +224,19 @@ Public Class frmEditArticles
             rowArticle.Item("custom_HEADLINE") = txtCustomTitle.Text
             rowArticle.Item("custom_text") = txtCustomText.Text
             rowArticle.Item("ARTICLE_DATE") = dtpRetrived.Value
-            rowArticle.Item("WEBARTICLE_ID") = 1
+            rowArticle.Item("WEBARTICLE_ID") = 0
             rowArticle.Item("RETRIVED") = 1
             rowArticle.Item("ARTICLE_ID") = mArticles.Article_id
             rowArticle.Item("RANKING") = mRanking
             rowArticle.EndEdit()
             AddArticle = False
             MsgBox("New article is saved.", MsgBoxStyle.Information)
-            ' Assumes the row just added sits last in the view.
+            ' The row just added sits last in the view unless the view is sorted; then it is
+            ' looked up from the end.
             mCurrentIndex = dvArticle.Count - 1
+            While dvArticle.Item(mCurrentIndex).Row IsNot rowArticle.Row
+                mCurrentIndex -= 1
+            End While
             BindData(mCurrentIndex)
             dvArticle.AllowNew = False
         Else
@@ -422,6 +426,8 @@ Public Class frmEditArticles
     End Sub
 
     Private Sub btnCopy_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCopy.Click
+        ' With no article there is none to copy.
+        If dvArticle.Count = 0 Then Exit Sub
         Dim frm As New frmCopyTo
         If frm.ShowDialog = DialogResult.OK Then
             Dim selectedId As Integer = frm.SelectedProjectId
@@ -456,11 +462,13 @@ Public Class frmEditArticles
                 db.CloseConnection()
             End If
         End If
+        frm.Dispose()
     End Sub
 
     Private Sub Button9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnViewSourceArticle.Click
         If dvArticle.Table Is Nothing Then Exit Sub
-        If dvArticle.Count > 0 Then
+        ' An article added here has no source address to show.
+        If dvArticle.Count > 0 AndAlso Not IsDBNull(dvArticle.Item(mCurrentIndex)("article_url")) Then
             Dim frm As New frmViewArticle
             Dim URL As String
             ' The search stores the complete address, site prefix included.
@@ -552,7 +560,8 @@ Public Class frmEditArticles
         Dim i As Integer
         Dim sValue As String = txtFindValue.Text
         For i = 0 To dvArticle.Count - 1
-            If dvArticle.Item(i).Item(sFields) = sValue Then
+            ' Compared as text: an id or a missing value never fails the comparison.
+            If Convert.ToString(dvArticle.Item(i).Item(sFields)) = sValue Then
                 dgArticles.UnSelect(dgArticles.CurrentRowIndex)
                 dgArticles.CurrentRowIndex = i
                 dgArticles.Select(i)

@@ -78,7 +78,7 @@ Public Class frmGeneratePages
 
             If dvArticle.Count > 0 Then
 
-                StatusBarPanel1.Text = "Generating pages"
+                OnFormThread(Sub() StatusBarPanel1.Text = "Generating pages")
 
                 'load index template
                 GetIndexTempleate(indexFile)
@@ -88,8 +88,8 @@ Public Class frmGeneratePages
                 ' before any article page is written, but index pages already written stay on
                 ' disk.
                 If Not CreateIndexPages() Then
-                    ProgressBar1.Value = 0
-                    StatusBarPanel1.Text = ""
+                    OnFormThread(Sub() ProgressBar1.Value = 0)
+                    OnFormThread(Sub() StatusBarPanel1.Text = "")
                     Exit Sub
                 End If
 
@@ -100,13 +100,13 @@ Public Class frmGeneratePages
                 'has to be done after index pages have been created
                 CreateArticlesPages()
 
-                ProgressBar1.Value = 0
-                StatusBarPanel1.Text = ""
+                OnFormThread(Sub() ProgressBar1.Value = 0)
+                OnFormThread(Sub() StatusBarPanel1.Text = "")
             Else
-                MsgBox("There is no articles for page generation !!!", MsgBoxStyle.Information)
+                OnFormThread(Sub() MsgBox("There is no articles for page generation !!!", MsgBoxStyle.Information))
             End If
         Else
-            MsgBox("File dose not exist :" & indexFile)
+            OnFormThread(Sub() MsgBox("File dose not exist :" & indexFile))
         End If
 
     End Sub
@@ -135,10 +135,12 @@ Public Class frmGeneratePages
 
         'apply filter
         'ALL articles
-        If rbArticlesAfter.Checked Then
-            'articles after the specified date
-            dvArticle.RowFilter = "ARTICLE_DATE>'" & dtpDate.Value & "'"
-        End If
+        OnFormThread(Sub()
+                         If rbArticlesAfter.Checked Then
+                             'articles after the specified date
+                             dvArticle.RowFilter = "ARTICLE_DATE>'" & dtpDate.Value & "'"
+                         End If
+                     End Sub)
 
         ' The date filter above narrows dvArticle, so from here on Count, the progress range and
         ' the related-link pool all refer to the filtered rows only. The filter is cleared again
@@ -161,10 +163,10 @@ Public Class frmGeneratePages
             Dim mInsideLink As Boolean
             Dim mCharPos As Integer
 
-            ProgressBar1.Value = 0
+            OnFormThread(Sub() ProgressBar1.Value = 0)
             ' One PerformStep per article. Example: 40 articles gives a Maximum of 39, with the
             ' first step taken on article one.
-            ProgressBar1.Maximum = dvArticle.Count - 1
+            OnFormThread(Sub() ProgressBar1.Maximum = dvArticle.Count - 1)
 
             'create pages from articles
             For i = 0 To dvArticle.Count - 1
@@ -200,8 +202,8 @@ Public Class frmGeneratePages
                     End If
                 End If
 
-                StatusBarPanel1.Text = "Creating article page " & (i + 1).ToString & " of " & dvArticle.Count.ToString
-                ProgressBar1.PerformStep()
+                OnFormThread(Sub() StatusBarPanel1.Text = "Creating article page " & (i + 1).ToString & " of " & dvArticle.Count.ToString)
+                OnFormThread(Sub() ProgressBar1.PerformStep())
 
 
                 'generate snippet
@@ -406,7 +408,7 @@ Public Class frmGeneratePages
 
         'reset filter to display all articles fetched
         dvArticle.RowFilter = ""
-        MsgBox("Pages are created !!!", MsgBoxStyle.Information)
+        OnFormThread(Sub() MsgBox("Pages are created !!!", MsgBoxStyle.Information))
 
     End Sub
 
@@ -425,14 +427,14 @@ Public Class frmGeneratePages
             mPageCount = CType(mNumberOfPages, Integer)
         End If
 
-        ProgressBar1.Value = 0
+        OnFormThread(Sub() ProgressBar1.Value = 0)
         ' One step per index page, so Maximum equals the page count.
-        ProgressBar1.Maximum = mPageCount
+        OnFormThread(Sub() ProgressBar1.Maximum = mPageCount)
 
         For mIndex = 1 To mPageCount
 
-            StatusBarPanel1.Text = "Creating index page " & mIndex.ToString & " of " & mPageCount.ToString
-            ProgressBar1.PerformStep()
+            OnFormThread(Sub() StatusBarPanel1.Text = "Creating index page " & mIndex.ToString & " of " & mPageCount.ToString)
+            OnFormThread(Sub() ProgressBar1.PerformStep())
 
             ' Article range for one page. Example, 10 per page: page 1 covers 0..9 and page 3
             ' covers 20..29. CreateIndexPage clamps the end on the last page.
@@ -480,7 +482,7 @@ Public Class frmGeneratePages
             Else
                 ' A missing headline aborts the whole index run. Index pages numbered before this
                 ' one are already written.
-                MsgBox("Title is missing, supply tiitle for article id: " & CType(dvArticle.Item(i)("article_id"), String), MsgBoxStyle.Exclamation)
+                OnFormThread(Sub() MsgBox("Title is missing, supply tiitle for article id: " & CType(dvArticle.Item(i)("article_id"), String), MsgBoxStyle.Exclamation))
                 Return False
             End If
 
@@ -516,7 +518,7 @@ Public Class frmGeneratePages
                     mArticleSnippet = CType(dvArticle.Item(i)("Article_text"), String)
                 End If
             Else
-                MsgBox("Article text is missing, supply text for article id: " & CType(dvArticle.Item(i)("article_id"), String), MsgBoxStyle.Exclamation)
+                OnFormThread(Sub() MsgBox("Article text is missing, supply text for article id: " & CType(dvArticle.Item(i)("article_id"), String), MsgBoxStyle.Exclamation))
                 Return False
             End If
 
@@ -682,6 +684,11 @@ Public Class frmGeneratePages
             Exit Sub
         End If
 
+        If Not IsNumeric(txtRelatedLinks.Text) Then
+            MsgBox("Please enter the number of related links !!!", MsgBoxStyle.Exclamation)
+            Exit Sub
+        End If
+
         snippetLength = CType(txtSnippetLength.Text, Integer)
         articlesPerIndexPage = CType(txtArticlesOnIndexPage.Text, Integer)
         removeArticleLinks = rbRemoveLinks.Checked
@@ -739,8 +746,13 @@ Public Class frmGeneratePages
 
             Dim t As Thread
 
-            ' Start new thread to work 
-            t = New Thread(New ThreadStart(AddressOf GeneratePages))
+            ' Start new thread to work; Generate stays disabled until it ends, so one run at a
+            ' time uses the view and the fields.
+            Button1.Enabled = False
+            t = New Thread(Sub()
+                               GeneratePages()
+                               OnFormThread(Sub() Button1.Enabled = True)
+                           End Sub)
             ' Generation runs on its own thread and reads the fields set above, so they must all
             ' be assigned before Start.
             t.Start()
@@ -1223,7 +1235,9 @@ Public Class frmGeneratePages
             mMaxFileNameLength = 60
             FileExtension = ".php"
 
-            fileName = "D:\asp\BrinoTia\_nail-fungus\data.dat"
+            ' The file goes into the project's save folder, made as Generate makes it.
+            System.IO.Directory.CreateDirectory(txtSavePath.Text)
+            fileName = txtSavePath.Text & "/data.dat"
 
 
 
@@ -1241,6 +1255,7 @@ Public Class frmGeneratePages
                     End If
                 Else
                     MsgBox("Article text is missing, supply text for article id: " & CType(dvArticle.Item(i)("article_id"), String), MsgBoxStyle.Exclamation)
+                    mStrippedArticle = String.Empty
                 End If
 
                 mStarTag = False

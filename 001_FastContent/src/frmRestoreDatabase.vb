@@ -46,9 +46,14 @@ Public Class frmRestoreDatabase
             sSource = Me.txtSourcePath.Text
             ' The live database at this fixed path is overwritten, and no copy of it is kept.
             sDest = Application.StartupPath & "\DB\FastContent.MDB"
-            System.IO.File.Copy(sSource, sDest, True)
-            ' The copy does not check the file's tables, so the user is asked to run validation.
-            MsgBox("Restore finished.Please Validate database (from Utilities menu) to ensure that database has correct structure !!!", MsgBoxStyle.Information)
+            ' A copy that fails, e.g. on a locked database, is reported and the button works again.
+            Try
+                System.IO.File.Copy(sSource, sDest, True)
+                ' The copy does not check the file's tables, so the user is asked to run validation.
+                MsgBox("Restore finished.Please Validate database (from Utilities menu) to ensure that database has correct structure !!!", MsgBoxStyle.Information)
+            Catch ex As Exception
+                MsgBox(ex.Message, MsgBoxStyle.Critical)
+            End Try
         Else
             MsgBox("Please select database file !!!", MsgBoxStyle.Exclamation)
         End If

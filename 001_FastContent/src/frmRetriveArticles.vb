@@ -53,8 +53,15 @@ Public Class frmRetriveArticles
         articleCount = 0
         mDatatable = Nothing
         strData = String.Empty
+        mErrorMessages = 0
+        mErrors = ""
         ProgressBar1.Value = 0
-        Dim t As New System.Threading.Thread(AddressOf GetArticles)
+        ' Start stays disabled while the articles are retrieved, so one run at a time shares strData.
+        Button1.Enabled = False
+        Dim t As New System.Threading.Thread(Sub()
+                                                 GetArticles()
+                                                 OnFormThread(Sub() Button1.Enabled = True)
+                                             End Sub)
         t.CurrentUICulture = New CultureInfo("en-US", False)
         t.Start()
     End Sub
@@ -67,18 +74,18 @@ Public Class frmRetriveArticles
         Dim db As New DataProvider
         mArticles = New Article
         dv.Table = mArticles.GetArticlesForRetrival(mProject_id)
-        ProgressBar1.Value = 0
-        ProgressBar1.Step = 1
+        OnFormThread(Sub() ProgressBar1.Value = 0)
+        OnFormThread(Sub() ProgressBar1.Step = 1)
         Dim text As String
         Dim headline As String
         Dim author As String
         text = ""
         Dim i As Integer
         If dv.Count > 0 Then
-            ProgressBar1.Maximum = dv.Count - 1
+            OnFormThread(Sub() ProgressBar1.Maximum = dv.Count - 1)
             For i = 0 To dv.Count - 1
-                ProgressBar1.PerformStep()
-                StatusBarPanel1.Text = "Retriving " & (i + 1).ToString & " of " & dv.Count.ToString & " articles"
+                OnFormThread(Sub() ProgressBar1.PerformStep())
+                OnFormThread(Sub() StatusBarPanel1.Text = "Retriving " & (i + 1).ToString & " of " & dv.Count.ToString & " articles")
                 If Not IsDBNull(dv(i)("Article_url")) Then
                     Dim SourceSite As String
                     SourceSite = dv(i)("source")
@@ -95,9 +102,9 @@ Public Class frmRetriveArticles
                         Catch ex As Exception
                             mErrorMessages = mErrorMessages + 1
                             If mErrorMessages = 1 Then
-                                MsgBox("Can't retrieve article target site " & SourceSite & " is probably changed formating of content.", MsgBoxStyle.Exclamation)
+                                OnFormThread(Sub() MsgBox("Can't retrieve article target site " & SourceSite & " is probably changed formating of content.", MsgBoxStyle.Exclamation))
                             Else
-                                StatusBarPanel1.Text = "Can't retrieve article target site " & SourceSite & " is probably changed formating of content."
+                                OnFormThread(Sub() StatusBarPanel1.Text = "Can't retrieve article target site " & SourceSite & " is probably changed formating of content.")
                             End If
                             If mErrorMessages < 51 Then
                                 mErrors = mErrors & vbCrLf & "Can't retrieve article text from source site: " & SourceSite & vbCrLf & ex.ToString
@@ -124,9 +131,9 @@ Public Class frmRetriveArticles
                         Catch ex As Exception
                             mErrorMessages = mErrorMessages + 1
                             If mErrorMessages = 1 Then
-                                MsgBox("Can't get author name or article title." & ex.ToString, MsgBoxStyle.Exclamation)
+                                OnFormThread(Sub() MsgBox("Can't get author name or article title." & ex.ToString, MsgBoxStyle.Exclamation))
                             Else
-                                StatusBarPanel1.Text = "Can't get author name or article title."
+                                OnFormThread(Sub() StatusBarPanel1.Text = "Can't get author name or article title.")
                             End If
                             If mErrorMessages < 51 Then
                                 mErrors = mErrors & vbCrLf & ex.ToString & SourceSite
@@ -195,29 +202,31 @@ Public Class frmRetriveArticles
                             author = ""
                             headline = ""
                             If db.OpenConnection = False Then
-                                MsgBox("Problem with database connection,check log file for last errors.", MsgBoxStyle.Exclamation)
+                                OnFormThread(Sub() MsgBox("Problem with database connection,check log file for last errors.", MsgBoxStyle.Exclamation))
                                 Exit Sub
                             End If
                             If db.ExecuteNonQuery(sSQL) = False Then
-                                MsgBox("Problem with saving retrived article,check log file for last errors.", MsgBoxStyle.Exclamation)
+                                OnFormThread(Sub() MsgBox("Problem with saving retrived article,check log file for last errors.", MsgBoxStyle.Exclamation))
                             End If
                             db.CloseConnection()
                         End If
                     End If
                 Else
-                    MsgBox("Article source/article url unknown - " & dv(i)("Headline"), MsgBoxStyle.Exclamation)
+                    OnFormThread(Sub() MsgBox("Article source/article url unknown - " & dv(i)("Headline"), MsgBoxStyle.Exclamation))
                 End If
             Next
             If mErrorMessages > 0 Then
-                Dim frmTextbox As New frmShowText
-                frmTextbox.Info = "Errors during retrieving (please report this to support@helpdesk.example):" & vbCrLf & mErrors
-                frmTextbox.StartPosition = FormStartPosition.CenterScreen
-                frmTextbox.ShowDialog()
+                OnFormThread(Sub()
+                                 Dim frmTextbox As New frmShowText
+                                 frmTextbox.Info = "Errors during retrieving (please report this to support@helpdesk.example):" & vbCrLf & mErrors
+                                 frmTextbox.StartPosition = FormStartPosition.CenterScreen
+                                 frmTextbox.ShowDialog()
+                             End Sub)
             End If
-            MsgBox("Finished articles  retrieving.", MsgBoxStyle.Information)
-            ProgressBar1.Value = 0
+            OnFormThread(Sub() MsgBox("Finished articles  retrieving.", MsgBoxStyle.Information))
+            OnFormThread(Sub() ProgressBar1.Value = 0)
         Else
-            MsgBox("There are no articles for retrival !!!", MsgBoxStyle.Exclamation)
+            OnFormThread(Sub() MsgBox("There are no articles for retrival !!!", MsgBoxStyle.Exclamation))
         End If
     End Sub
 
@@ -228,6 +237,9 @@ Public Class frmRetriveArticles
             Dim success As Boolean
             success = False
             Dim ex As Exception
+            Dim tries As Integer = 0
+            ' A failed call is retried every 500 ms; after GoogleTries failed calls the article
+            ' counts as an error and is left for a later run.
             While success = False
                 Try
                     g = ws.doGetCachedPage(mGoogleKey, url)
@@ -235,11 +247,16 @@ Public Class frmRetriveArticles
                     success = True
                 Catch ex2 As Exception
                     ex = ex2
-                    StatusBarPanel1.Text = "Google API error - new API call is generated please wait."
+                    OnFormThread(Sub() StatusBarPanel1.Text = "Google API error - new API call is generated please wait.")
                     If mErrorMessages < 51 Then
                         mErrors = mErrors & vbCrLf & ex.ToString & vbCrLf
                     End If
-
+                    tries += 1
+                    If tries = GoogleTries Then
+                        mErrorMessages = mErrorMessages + 1
+                        Return False
+                    End If
+                    Thread.Sleep(500)
                 End Try
             End While
             Return True
@@ -251,7 +268,7 @@ Public Class frmRetriveArticles
                 objRequest = System.Net.WebRequest.Create(url)
                 objResponse = objRequest.GetResponse()
             Catch ex As Exception
-                MsgBox(ex.ToString, MsgBoxStyle.Critical)
+                OnFormThread(Sub() MsgBox(ex.ToString, MsgBoxStyle.Critical))
                 Return False
             End Try
             Try
@@ -259,7 +276,7 @@ Public Class frmRetriveArticles
                 strData = objReader.ReadToEnd()
                 objReader.Close()
             Catch ex As Exception
-                MsgBox(ex.ToString, MsgBoxStyle.Critical)
+                OnFormThread(Sub() MsgBox(ex.ToString, MsgBoxStyle.Critical))
                 Return False
             End Try
             Return True

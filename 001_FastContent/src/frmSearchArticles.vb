@@ -196,18 +196,23 @@ Public Class frmSearchArticles
     ''' keyword in turn.
     ''' </summary>
     Private Sub ArticleSearch()
-        ' Each comma-separated entry is a keyword as typed. Only the end of the whole text is
-        ' trimmed, so a space after a comma stays part of the next keyword.
-        Dim tmpArray() As String = txtSearchTerm.Text.TrimEnd.Split(",")
+        Dim tmpArray() As String
         Dim googleOperator As String
-        ' A trailing colon is added, so "allintitle" becomes "allintitle:". With the box empty
-        ' googleOperator stays Nothing, which concatenates as an empty string.
-        If txtGoogleOperator.Text.Length > 0 Then
-            googleOperator = txtGoogleOperator.Text.TrimEnd
-            If Not googleOperator.EndsWith(":") Then googleOperator = googleOperator & ":"
-        End If
-
-        btnStart.Enabled = False
+        Dim checkedSites As New ArrayList
+        ' The boxes and the directory list are read on the form's thread.
+        OnFormThread(Sub()
+                         ' Each comma-separated entry is a keyword as typed. Only the end of the whole text is
+                         ' trimmed, so a space after a comma stays part of the next keyword.
+                         tmpArray = txtSearchTerm.Text.TrimEnd.Split(",")
+                         ' A trailing colon is added, so "allintitle" becomes "allintitle:". With the box empty
+                         ' googleOperator stays Nothing, which concatenates as an empty string.
+                         If txtGoogleOperator.Text.Length > 0 Then
+                             googleOperator = txtGoogleOperator.Text.TrimEnd
+                             If Not googleOperator.EndsWith(":") Then googleOperator = googleOperator & ":"
+                         End If
+                         checkedSites.AddRange(cboSites.CheckedItems)
+                         btnStart.Enabled = False
+                     End Sub)
         ' A new table is made for each run; the grid was unbound in StartSearch. With AllowNew off
         ' the grid shows no blank row for adding.
         mDatatable = CreateDataTable()
@@ -216,64 +221,64 @@ Public Class frmSearchArticles
         Dim directory As String
         Dim URL, strPost As String
 
-        For i = 0 To cboSites.CheckedItems.Count - 1
-            directory = cboSites.CheckedItems(i)
+        For i = 0 To checkedSites.Count - 1
+            directory = checkedSites(i)
             ' Branches match the checked item's text upper-cased and trimmed, so these strings
             ' must follow the item texts in cboSites.
             If directory.ToUpper.TrimEnd = "EZINEARTICLES.COM (GOOGLE SEARCH)" Then
                 For j = 0 To tmpArray.Length - 1
-                    StatusBarPanel1.Text = "Performing search at: " & directory & " for keyword : " & tmpArray(j)
+                    OnFormThread(Sub() StatusBarPanel1.Text = "Performing search at: " & directory & " for keyword : " & tmpArray(j))
                     URL = "sopt=body&stxt=" & tmpArray(j)
                     If mGoogleKey.TrimEnd.Length > 0 Then
                         getResults(googleOperator & """" & tmpArray(j) & """ site:www.ezinearticles.com", directory)
                     Else
-                        MsgBox("Please enter you Google Api Key on File menu > Settings screen", MsgBoxStyle.Exclamation)
+                        OnFormThread(Sub() MsgBox("Please enter you Google Api Key on File menu > Settings screen", MsgBoxStyle.Exclamation))
                     End If
 
                 Next
             ElseIf directory.ToUpper.TrimEnd = "ISNARE.COM (GOOGLE SEARCH)" Then
                 For j = 0 To tmpArray.Length - 1
-                    StatusBarPanel1.Text = "Performing search at: " & directory & " for keyword : " & tmpArray(j)
+                    OnFormThread(Sub() StatusBarPanel1.Text = "Performing search at: " & directory & " for keyword : " & tmpArray(j))
                     If mGoogleKey.TrimEnd.Length > 0 Then
                         getResults(googleOperator & """" & tmpArray(j) & """ site:www.isnare.com", directory)
                     Else
-                        MsgBox("Please enter you Google Api Key on File menu > Settings screen", MsgBoxStyle.Exclamation)
+                        OnFormThread(Sub() MsgBox("Please enter you Google Api Key on File menu > Settings screen", MsgBoxStyle.Exclamation))
                     End If
                 Next
             ElseIf directory.ToUpper.TrimEnd = "GOARTICLES.COM (GOOGLE SEARCH)" Then
                 For j = 0 To tmpArray.Length - 1
-                    StatusBarPanel1.Text = "Performing search at: " & directory & " for keyword : " & tmpArray(j)
+                    OnFormThread(Sub() StatusBarPanel1.Text = "Performing search at: " & directory & " for keyword : " & tmpArray(j))
                     If mGoogleKey.TrimEnd.Length > 0 Then
                         getResults(googleOperator & """" & tmpArray(j) & """ site:www.goarticles.com", directory)
                     Else
-                        MsgBox("Please enter you Google Api Key on File menu > Settings screen", MsgBoxStyle.Exclamation)
+                        OnFormThread(Sub() MsgBox("Please enter you Google Api Key on File menu > Settings screen", MsgBoxStyle.Exclamation))
                     End If
                 Next
             ElseIf directory.ToUpper.TrimEnd = "ARTICLECITY.COM (GOOGLE SEARCH)" Then
                 For j = 0 To tmpArray.Length - 1
-                    StatusBarPanel1.Text = "Performing search at: " & directory & " for keyword : " & tmpArray(j)
+                    OnFormThread(Sub() StatusBarPanel1.Text = "Performing search at: " & directory & " for keyword : " & tmpArray(j))
                     If mGoogleKey.TrimEnd.Length > 0 Then
                         getResults(googleOperator & """" & tmpArray(j) & """ site:www.articlecity.com", directory)
                     Else
-                        MsgBox("Please enter you Google Api Key on File menu > Settings screen", MsgBoxStyle.Exclamation)
+                        OnFormThread(Sub() MsgBox("Please enter you Google Api Key on File menu > Settings screen", MsgBoxStyle.Exclamation))
                     End If
                 Next
             ElseIf directory.ToUpper.TrimEnd = "CONTENTDESK.COM (GOOGLE SEARCH)" Then
                 For j = 0 To tmpArray.Length - 1
-                    StatusBarPanel1.Text = "Performing search at: " & directory & " for keyword : " & tmpArray(j)
+                    OnFormThread(Sub() StatusBarPanel1.Text = "Performing search at: " & directory & " for keyword : " & tmpArray(j))
                     If mGoogleKey.TrimEnd.Length > 0 Then
                         getResults(googleOperator & """" & tmpArray(j) & """ site:www.contentdesk.com", directory)
                     Else
-                        MsgBox("Please enter you Google Api Key on File menu > Settings screen", MsgBoxStyle.Exclamation)
+                        OnFormThread(Sub() MsgBox("Please enter you Google Api Key on File menu > Settings screen", MsgBoxStyle.Exclamation))
                     End If
                 Next
             ElseIf directory.ToUpper.TrimEnd = "ARTICLEHUB.COM (GOOGLE SEARCH)" Then
                 For j = 0 To tmpArray.Length - 1
-                    StatusBarPanel1.Text = "Performing search at: " & directory & " for keyword : " & tmpArray(j)
+                    OnFormThread(Sub() StatusBarPanel1.Text = "Performing search at: " & directory & " for keyword : " & tmpArray(j))
                     If mGoogleKey.TrimEnd.Length > 0 Then
                         getResults(googleOperator & """" & tmpArray(j) & """ site:www.ARTICLEHUB.com", directory)
                     Else
-                        MsgBox("Please enter you Google Api Key on File menu > Settings screen", MsgBoxStyle.Exclamation)
+                        OnFormThread(Sub() MsgBox("Please enter you Google Api Key on File menu > Settings screen", MsgBoxStyle.Exclamation))
                     End If
                 Next
             ElseIf directory.ToUpper.TrimEnd = "EZINEARTICLES.COM" Then
@@ -284,8 +289,8 @@ Public Class frmSearchArticles
                         SearchStopped()
                         Exit Sub
                     End If
-                    StatusBarPanel1.Text = "Performing search at: " & directory & " for keyword : " & tmpArray(j)
-                    URL = "sopt=title&stxt=" & tmpArray(j)
+                    OnFormThread(Sub() StatusBarPanel1.Text = "Performing search at: " & directory & " for keyword : " & tmpArray(j))
+                    URL = "sopt=title&stxt=" & Uri.EscapeDataString(tmpArray(j))
                     If readHtmlPageWithPost("http://www.ezinearticles.com", URL) Then
                         ParseRootDocument(directory)
                         ' For this site articleCount is the number of headline links on the page,
@@ -301,8 +306,8 @@ Public Class frmSearchArticles
                         SearchStopped()
                         Exit Sub
                     End If
-                    StatusBarPanel1.Text = "Performing search at:" & directory & " for keyword : " & tmpArray(j)
-                    URL = "q=" & tmpArray(j)
+                    OnFormThread(Sub() StatusBarPanel1.Text = "Performing search at:" & directory & " for keyword : " & tmpArray(j))
+                    URL = "q=" & Uri.EscapeDataString(tmpArray(j))
                     If readHtmlPageWithPost("http://www.articlehub.com/admin.php", URL) Then
                         ParseRootDocument(directory)
                         If articleCount > 0 Then
@@ -314,14 +319,14 @@ Public Class frmSearchArticles
                 Dim k, n As Integer
 
                 For j = 0 To tmpArray.Length - 1
-                    StatusBarPanel1.Text = "Performing search at:" & directory & " for keyword : " & tmpArray(j)
-                    URL = "searchchoice=all&searchtype=new&searchterm=" & tmpArray(j)
+                    OnFormThread(Sub() StatusBarPanel1.Text = "Performing search at:" & directory & " for keyword : " & tmpArray(j))
+                    URL = "searchchoice=all&searchtype=new&searchterm=" & Uri.EscapeDataString(tmpArray(j))
                     If readHtmlPageWithPost("http://www.family-content.com/cgi-bin/articles/search.pl", URL) Then
                         ParseRootDocument(directory)
                         If articleCount > 0 Then
-                            ProgressBar1.Value = 0
-                            ProgressBar1.Step = 20
-                            ProgressBar1.Maximum = articleCount
+                            OnFormThread(Sub() ProgressBar1.Value = 0)
+                            OnFormThread(Sub() ProgressBar1.Step = 20)
+                            OnFormThread(Sub() ProgressBar1.Maximum = articleCount)
                             ' Results come in pages of 20, with the first page taken from the
                             ' search above. For 45 results n runs 1, 21, 41 and the status shows 1
                             ' to 21, 21 to 41 and 41 to 45.
@@ -343,17 +348,17 @@ Public Class frmSearchArticles
                                 Else
                                     k = articleCount
                                 End If
-                                StatusBarPanel1.Text = "Retriving article headlines source: " & directory & " from result " & n.ToString & " to " & k.ToString & " from " & articleCount.ToString
+                                OnFormThread(Sub() StatusBarPanel1.Text = "Retriving article headlines source: " & directory & " from result " & n.ToString & " to " & k.ToString & " from " & articleCount.ToString)
                                 If n = 1 Then
                                     ParseSearchResults(directory)
-                                    ProgressBar1.PerformStep()
+                                    OnFormThread(Sub() ProgressBar1.PerformStep())
                                 Else
                                     ' Later pages are posted with searchnum set to n - 1, so n =
                                     ' 21 sends 20 and n = 41 sends 40.
-                                    strPost = "searchtype=num&searchchoice=any&searchnum=" & (n - 1).ToString & "&searchterm=" & tmpArray(j)
+                                    strPost = "searchtype=num&searchchoice=any&searchnum=" & (n - 1).ToString & "&searchterm=" & Uri.EscapeDataString(tmpArray(j))
                                     If readHtmlPageWithPost("http://www.family-content.com/cgi-bin/articles/search.pl", strPost) Then
                                         ParseSearchResults(directory)
-                                        ProgressBar1.PerformStep()
+                                        OnFormThread(Sub() ProgressBar1.PerformStep())
                                     End If
 
                                 End If
@@ -366,14 +371,14 @@ Public Class frmSearchArticles
                 Dim k, n As Integer
 
                 For j = 0 To tmpArray.Length - 1
-                    StatusBarPanel1.Text = "Performing search at:" & directory & " for keyword : " & tmpArray(j)
-                    URL = "keyword=" & tmpArray(j) & "&what=title"
+                    OnFormThread(Sub() StatusBarPanel1.Text = "Performing search at:" & directory & " for keyword : " & tmpArray(j))
+                    URL = "keyword=" & Uri.EscapeDataString(tmpArray(j)) & "&what=title"
                     If readHtmlPageWithPost("http://www.ideamarketers.com/library/results.cfm?wherefrom=SEARCH", URL) Then
                         ParseRootDocument(directory)
                         If articleCount > 0 Then
-                            ProgressBar1.Value = 0
-                            ProgressBar1.Step = 10
-                            ProgressBar1.Maximum = articleCount
+                            OnFormThread(Sub() ProgressBar1.Value = 0)
+                            OnFormThread(Sub() ProgressBar1.Step = 10)
+                            OnFormThread(Sub() ProgressBar1.Maximum = articleCount)
                             ' Results come in pages of 10, with the first page taken from the POST
                             ' above.
                             For n = 1 To articleCount Step 10
@@ -391,16 +396,16 @@ Public Class frmSearchArticles
                                 Else
                                     k = articleCount
                                 End If
-                                StatusBarPanel1.Text = "Retriving article headlines source: " & directory & " from result " & n.ToString & " to " & k.ToString & " from " & articleCount.ToString
+                                OnFormThread(Sub() StatusBarPanel1.Text = "Retriving article headlines source: " & directory & " from result " & n.ToString & " to " & k.ToString & " from " & articleCount.ToString)
                                 If n = 1 Then
                                     ParseSearchResults(directory)
-                                    ProgressBar1.PerformStep()
+                                    OnFormThread(Sub() ProgressBar1.PerformStep())
                                 Else
                                     ' Later pages are fetched with GET, with the keyword in the
                                     ' query string.
-                                    If GetData("http://www.ideamarketers.com/library/results.cfm?what=both&StartRow=" & (n + 1).ToString & "&wherefrom=Start&keyword=" & tmpArray(j)) Then
+                                    If GetData("http://www.ideamarketers.com/library/results.cfm?what=both&StartRow=" & (n + 1).ToString & "&wherefrom=Start&keyword=" & Uri.EscapeDataString(tmpArray(j))) Then
                                         ParseSearchResults(directory)
-                                        ProgressBar1.PerformStep()
+                                        OnFormThread(Sub() ProgressBar1.PerformStep())
                                     End If
 
                                 End If
@@ -415,12 +420,12 @@ Public Class frmSearchArticles
         Try
             ' Binding is queued to the form's thread. The table is complete by now.
             Me.BeginInvoke(CallDataBindToDataGrid)
-            ProgressBar1.Value = 0
-            StatusBarPanel1.Text = "Article headlines retrived"
-            btnStart.Enabled = True
+            OnFormThread(Sub() ProgressBar1.Value = 0)
+            OnFormThread(Sub() StatusBarPanel1.Text = "Article headlines retrived")
+            OnFormThread(Sub() btnStart.Enabled = True)
         Catch ex As Exception
-            MsgBox("There is problem with datagrid binding after search has finished.", MsgBoxStyle.Critical)
-            mLogger.WriteException(ex)
+            OnFormThread(Sub() MsgBox("There is problem with datagrid binding after search has finished.", MsgBoxStyle.Critical))
+            OnFormThread(Sub() mLogger.WriteException(ex))
         End Try
     End Sub
     Private Sub SearchStopped()
@@ -428,13 +433,13 @@ Public Class frmSearchArticles
             ' The parse loops set a snippet filter on DefaultView while they run; it is cleared so
             ' the grid shows every row.
             mDatatable.DefaultView.RowFilter = Nothing
-            StatusBarPanel1.Text = "Article headlines search stopped"
-            ProgressBar1.Value = 0
+            OnFormThread(Sub() StatusBarPanel1.Text = "Article headlines search stopped")
+            OnFormThread(Sub() ProgressBar1.Value = 0)
             Me.BeginInvoke(CallDataBindToDataGrid)
-            btnStart.Enabled = True
+            OnFormThread(Sub() btnStart.Enabled = True)
         Catch ex As Exception
-            MsgBox("There is problem with datagrid binding after search has finished.", MsgBoxStyle.Critical)
-            mLogger.WriteException(ex)
+            OnFormThread(Sub() MsgBox("There is problem with datagrid binding after search has finished.", MsgBoxStyle.Critical))
+            OnFormThread(Sub() mLogger.WriteException(ex))
         End Try
 
     End Sub
@@ -451,7 +456,7 @@ Public Class frmSearchArticles
 
             response = request.GetResponse()
         Catch ex As Exception
-            mLogger.WriteException(ex)
+            OnFormThread(Sub() mLogger.WriteException(ex))
             Return False
         End Try
 
@@ -464,7 +469,7 @@ Public Class frmSearchArticles
             strData = content
 
         Catch ex As Exception
-            mLogger.WriteException(ex)
+            OnFormThread(Sub() mLogger.WriteException(ex))
             Return False
         End Try
         Return True
@@ -485,7 +490,7 @@ Public Class frmSearchArticles
             myWriter.Write(strPost)
             myWriter.Close()
         Catch ex As Exception
-            mLogger.WriteException(ex)
+            OnFormThread(Sub() mLogger.WriteException(ex))
             Return False
         End Try
 
@@ -498,7 +503,7 @@ Public Class frmSearchArticles
             strData = sr.ReadToEnd()
             sr.Close()
         Catch ex As Exception
-            mLogger.WriteException(ex)
+            OnFormThread(Sub() mLogger.WriteException(ex))
             Return False
         End Try
 
@@ -602,12 +607,12 @@ Public Class frmSearchArticles
             Dim frm As New frmViewArticle
             ' IdeaMarketers links are relative to /library/, and EZineArticles links are appended
             ' straight to the host. Other sources already hold full URLs.
-            If CStr(mDatatable.Rows(DataGrid1.CurrentRowIndex).Item("SOURCE")).ToUpper = "ideamarketers.com".ToUpper Then
-                article_url = "http://www.ideamarketers.com/library/" & CStr(mDatatable.Rows(DataGrid1.CurrentRowIndex).Item("ARTICLE_URL"))
-            ElseIf CStr(mDatatable.Rows(DataGrid1.CurrentRowIndex).Item("SOURCE")).ToUpper = "ezinearticles.com".ToUpper Then
-                article_url = "http://www.ezinearticles.com" & CStr(mDatatable.Rows(DataGrid1.CurrentRowIndex).Item("ARTICLE_URL"))
+            If CStr(mDatatable.DefaultView(DataGrid1.CurrentRowIndex).Item("SOURCE")).ToUpper = "ideamarketers.com".ToUpper Then
+                article_url = "http://www.ideamarketers.com/library/" & CStr(mDatatable.DefaultView(DataGrid1.CurrentRowIndex).Item("ARTICLE_URL"))
+            ElseIf CStr(mDatatable.DefaultView(DataGrid1.CurrentRowIndex).Item("SOURCE")).ToUpper = "ezinearticles.com".ToUpper Then
+                article_url = "http://www.ezinearticles.com" & CStr(mDatatable.DefaultView(DataGrid1.CurrentRowIndex).Item("ARTICLE_URL"))
             Else
-                article_url = mDatatable.Rows(DataGrid1.CurrentRowIndex).Item("article_url")
+                article_url = mDatatable.DefaultView(DataGrid1.CurrentRowIndex).Item("article_url")
             End If
             frm.ArticleURL = article_url
             frm.WindowState = FormWindowState.Maximized
@@ -742,6 +747,8 @@ Public Class frmSearchArticles
         Dim RexMatch As Match
         Dim MatchCol As MatchCollection
         Dim pattern As String
+        ' A page without a count match gives 0, not the count of the keyword before.
+        articleCount = 0
         ' If GoArticles.com search display how many results are found here
         If sourceSite.ToUpper.TrimEnd = "GOARTICLES.COM" Then
             If searchTerm.Length > 0 Then
@@ -921,10 +928,10 @@ Public Class frmSearchArticles
                     mRow.Item("RETRIVE") = True
                     mDatatable.Rows.Add(mRow)
                 Else
-                    StatusBarPanel1.Text = "Skipping: " & mTitle
+                    OnFormThread(Sub() StatusBarPanel1.Text = "Skipping: " & mTitle)
                 End If
             Else
-                StatusBarPanel1.Text = "Skipping: " & mTitle
+                OnFormThread(Sub() StatusBarPanel1.Text = "Skipping: " & mTitle)
             End If
 
         Next
@@ -948,20 +955,23 @@ Public Class frmSearchArticles
             Exit Sub
         End If
         Dim googleSuccess As Boolean = False
+        Dim googleErrors As Integer = 0
         While Not googleSuccess
             Try
                 ' The first call both fetches results 1 to 10 and reports Google's estimated
                 ' total, which sizes the paging loop and the progress bar. A failed call is
-                ' retried every 500 ms until one succeeds. The stop flag is read only outside
+                ' retried every 500 ms until one succeeds; after GoogleTries failed calls the
+                ' error is shown and the query given up. The stop flag is read only outside
                 ' these retry loops.
                 results = service.doGoogleSearch(mGoogleKey, searchTerm, startRecord, maxRecords, False, "", False, "", "", "")
                 googleCount = results.estimatedTotalResultsCount
-                ProgressBar1.Value = 0
-                ProgressBar1.Step = 10
-                ProgressBar1.Maximum = googleCount
+                OnFormThread(Sub() ProgressBar1.Value = 0)
+                OnFormThread(Sub() ProgressBar1.Step = 10)
+                OnFormThread(Sub() ProgressBar1.Maximum = googleCount)
                 googleSuccess = True
             Catch ex As Exception
-                StatusBarPanel1.Text = "Google API error - new API call is generated please wait."
+                OnFormThread(Sub() StatusBarPanel1.Text = "Google API error - new API call is generated please wait.")
+                If GoogleGaveUp(ex, googleErrors) Then Exit Sub
                 Thread.Sleep(500)
 
             End Try
@@ -979,18 +989,20 @@ Public Class frmSearchArticles
                     Exit Sub
                 End If
 
-                ProgressBar1.PerformStep()
+                OnFormThread(Sub() ProgressBar1.PerformStep())
                 ' For startRecord 10 the status reads "from result 11 to 21".
-                StatusBarPanel1.Text = "Retriving article headlines source: " & sourceSite & " from result " & (startRecord + 1).ToString & " to " & (startRecord + 11).ToString & " from " & googleCount.ToString
+                OnFormThread(Sub() StatusBarPanel1.Text = "Retriving article headlines source: " & sourceSite & " from result " & (startRecord + 1).ToString & " to " & (startRecord + 11).ToString & " from " & googleCount.ToString)
 
                 googleSuccess = False
+                googleErrors = 0
                 If startRecord > 0 Then
                     While Not googleSuccess
                         Try
                             results = service.doGoogleSearch(mGoogleKey, searchTerm, startRecord, 10, False, "", False, "", "", "")
                             googleSuccess = True
                         Catch ex As Exception
-                            StatusBarPanel1.Text = "Google API error - new API call is generated please wait."
+                            OnFormThread(Sub() StatusBarPanel1.Text = "Google API error - new API call is generated please wait.")
+                            If GoogleGaveUp(ex, googleErrors) Then Exit Sub
                             Thread.Sleep(500)
                         End Try
                     End While
@@ -1079,11 +1091,20 @@ Public Class frmSearchArticles
                 End If
             Next
             mDatatable.DefaultView.RowFilter = Nothing
-            StatusBarPanel1.Text = "Article headlines retrived"
-            ProgressBar1.Value = 0
+            OnFormThread(Sub() StatusBarPanel1.Text = "Article headlines retrived")
+            OnFormThread(Sub() ProgressBar1.Value = 0)
         End If
 
     End Sub
+    ''' <summary>
+    ''' Counts a failed Google call; after GoogleTries in a row the error is shown and True returned.
+    ''' </summary>
+    Private Function GoogleGaveUp(ByVal ex As Exception, ByRef googleErrors As Integer) As Boolean
+        googleErrors += 1
+        If googleErrors < GoogleTries Then Return False
+        OnFormThread(Sub() mLogger.WriteException(ex))
+        Return True
+    End Function
     Private Sub DataGrid1_CurrentCellChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles DataGrid1.CurrentCellChanged
         ' Selecting the whole row lets the yellow selection colours mark the current row.
         If DataGrid1.CurrentRowIndex > -1 Then

@@ -2,7 +2,7 @@ Public Class frmSearchLocal
     Inherits FastContent.ChildForm
 
     ''' <summary>
-    ''' The connection is opened in Load and closed in Closing. The search and the copy both use it.
+    ''' The connection is opened in Load and closed in Closing. The search uses it.
     ''' </summary>
     Dim mDP As New DataProvider
     Dim dvArticles As New DataView
@@ -129,15 +129,22 @@ Public Class frmSearchLocal
         If f.ShowDialog() = DialogResult.OK Then
             toProject_Id = f.SelectedProjectId
             ' toProject_Id is assigned before the thread starts, because CopyArticles reads it
-            ' instead of taking a parameter.
+            ' instead of taking a parameter. The list stays as it is until the copy ends.
+            btnStart.Enabled = False
+            Button4.Enabled = False
+            btnCopy.Enabled = False
             Dim t As New Threading.Thread(AddressOf CopyArticles)
             t.Start()
         End If
+        f.Dispose()
     End Sub
     Private Sub CopyArticles()
         Dim sSQL As String
         Dim sTEST As String
         Dim i As Integer
+        ' The copy has its own connection, which closing the window leaves open until it ends.
+        Dim db As New DataProvider
+        db.OpenConnection()
         For i = 0 To dvArticles.Count - 1
             ' Rows whose COPY was never set count as not selected.
             If Not IsDBNull(dvArticles.Item(i)("COPY")) Then
@@ -145,8 +152,8 @@ Public Class frmSearchLocal
                     ' An article counts as already present when the target project holds the same
                     ' headline, with trailing spaces ignored. Only then is it skipped.
                     sTEST = "SELECT 1 FROM ARTICLES WHERE HEADLINE='" & CType(dvArticles.Item(i)("HEADLINE"), String).TrimEnd.Replace("'", "''") & "' AND PROJECT_ID=" & toProject_Id.ToString()
-                    If mDP.ExecuteScalar(sTEST) <> 1 Then
-                        StatusBarPanel1.Text = "Copying article : " & CType(dvArticles.Item(i)("HEADLINE"), String)
+                    If db.ExecuteScalar(sTEST) <> 1 Then
+                        OnFormThread(Sub() StatusBarPanel1.Text = "Copying article : " & CType(dvArticles.Item(i)("HEADLINE"), String))
                         ' Values below must be appended in this column order. Missing custom
                         ' fields become empty strings, not NULL.
                         sSQL = "INSERT INTO ARTICLES (PROJECT_ID,HEADLINE,CUSTOM_HEADLINE,CUSTOM_TEXT,AUTHOR,ARTICLE_TEXT,ARTICLE_DATE,WEBARTICLE_ID,RETRIVED,PUBLISHED_DATE) VALUES("
@@ -171,18 +178,24 @@ Public Class frmSearchLocal
                         sSQL &= "DATE(),"
                         sSQL = sSQL & dvArticles.Item(i)("WEBARTICLE_ID") & ",1,'" & CType(dvArticles.Item(i)("PUBLISHED_DATE"), String).Replace("'", "''") & "')"
 
-                        If mDP.ExecuteNonQuery(sSQL) = False Then
-                            MsgBox("Error", MsgBoxStyle.Exclamation)
+                        If db.ExecuteNonQuery(sSQL) = False Then
+                            OnFormThread(Sub() MsgBox("Error", MsgBoxStyle.Exclamation))
                         End If
 
                     Else
-                        StatusBarPanel1.Text = "Project already contain article : " & CType(dvArticles.Item(i)("HEADLINE"), String)
+                        OnFormThread(Sub() StatusBarPanel1.Text = "Project already contain article : " & CType(dvArticles.Item(i)("HEADLINE"), String))
                     End If
                 End If
             End If
         Next i
-        StatusBarPanel1.Text = "Copying finished."
-        MsgBox("Copying finished.", MsgBoxStyle.Information)
+        db.CloseConnection()
+        OnFormThread(Sub()
+                         btnStart.Enabled = True
+                         Button4.Enabled = True
+                         btnCopy.Enabled = True
+                     End Sub)
+        OnFormThread(Sub() StatusBarPanel1.Text = "Copying finished.")
+        OnFormThread(Sub() MsgBox("Copying finished.", MsgBoxStyle.Information))
 
 
     End Sub

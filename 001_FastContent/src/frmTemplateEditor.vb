@@ -88,11 +88,9 @@ Public Class frmTemplateEditor
         Dim dirBr As New DirectoryBrowser()
         dirBr.Description = "Select templeate"
         dirBr.ShowFileBrowser()
-        Me.mTemplateFile = dirBr.ReturnPath
-        dirBr = Nothing
-
-        ' A blank path loads nothing.
-        If Me.mTemplateFile.TrimEnd.Length > 0 Then
+        ' A blank path (the browser cancelled) loads nothing and keeps the file that is open.
+        If dirBr.ReturnPath.TrimEnd.Length > 0 Then
+            Me.mTemplateFile = dirBr.ReturnPath
             ' Encoding.Default is the system ANSI code page. Both save paths write with the same
             ' encoding, so text read here is written back unchanged on the same machine.
             Dim recReader As New IO.StreamReader(Me.mTemplateFile, System.Text.Encoding.Default)
@@ -100,6 +98,7 @@ Public Class frmTemplateEditor
             recReader.Close()
             Me.txtTemplateFile.Text = Me.mTemplateFile
         End If
+        dirBr = Nothing
     End Sub
 
     Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click

@@ -107,12 +107,14 @@ Public Class DataGridButtonColumn
             If bm Is _buttonFacePressed Then textXStartPos += 1
 
             'Draw the cell text by GDI
-            g.DrawString( _
-                text, _
-                dg.Font, _
-                New SolidBrush(dg.ForeColor), _
-                textXStartPos, _
-                textYStartPos)
+            Using textBrush As New SolidBrush(dg.ForeColor)
+                g.DrawString( _
+                    text, _
+                    dg.Font, _
+                    textBrush, _
+                    textXStartPos, _
+                    textYStartPos)
+            End Using
         End If
     End Sub
 
@@ -135,8 +137,9 @@ Public Class DataGridButtonColumn
         Dim ht As DataGrid.HitTestInfo = dg.HitTest( _
             New Point(e.X, e.Y))
 
-        'Test whether we are over the correct cell
-        Dim hit As Boolean = (ht.Column = _columnNum And ht.Row > -1)
+        'Test whether we are over the correct cell, the one that was pressed
+        Dim hit As Boolean = (ht.Column = _columnNum And ht.Row > -1 And ht.Row = _pressedRow)
+        Dim pressedRow As Integer = _pressedRow
 
         'Reset the pressed row
         _pressedRow = -1
@@ -167,6 +170,9 @@ Public Class DataGridButtonColumn
 
             'Raise the CellButtonClicked event
             RaiseEvent CellButtonClicked(Me, New DataGridCellButtonClickEventArgs(ht.Row, ht.Column))
+        ElseIf pressedRow > -1 Then
+            ' Released elsewhere: the pressed cell is painted released again.
+            dg.Invalidate(dg.GetCellBounds(pressedRow, _columnNum))
         End If
 
     End Sub
@@ -225,7 +231,9 @@ Public Class DataGridButtonColumn
         If isSelected Then backBrushColor = dg.SelectionBackColor Else backBrushColor = dg.BackColor
         Dim foreBrushColor As Color
         If isSelected Then foreBrushColor = dg.SelectionForeColor Else foreBrushColor = dg.ForeColor
-        g.FillRectangle(New SolidBrush(backBrushColor), bounds)
+        Using cellBrush As New SolidBrush(backBrushColor)
+            g.FillRectangle(cellBrush, bounds)
+        End Using
 
         'Get the cell contents
         Dim content As String = Me.GetColumnValueAtRow(source, rowNum).ToString
