@@ -201,11 +201,13 @@ Public Class frmSearchArticles
         Dim checkedSites As New ArrayList
         ' The boxes and the directory list are read on the form's thread.
         OnFormThread(Sub()
-                         ' Each comma-separated entry is a keyword as typed. Only the end of the whole text is
-                         ' trimmed, so a space after a comma stays part of the next keyword.
+                         ' Each comma-separated entry is a keyword as typed. Only the end of the
+                         ' whole text is trimmed, so a space after a comma stays part of the next
+                         ' keyword.
                          tmpArray = txtSearchTerm.Text.TrimEnd.Split(",")
-                         ' A trailing colon is added, so "allintitle" becomes "allintitle:". With the box empty
-                         ' googleOperator stays Nothing, which concatenates as an empty string.
+                         ' A trailing colon is added, so "allintitle" becomes "allintitle:". With the
+                         ' box empty googleOperator stays Nothing, which concatenates as an empty
+                         ' string.
                          If txtGoogleOperator.Text.Length > 0 Then
                              googleOperator = txtGoogleOperator.Text.TrimEnd
                              If Not googleOperator.EndsWith(":") Then googleOperator = googleOperator & ":"
