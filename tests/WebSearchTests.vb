@@ -125,18 +125,16 @@ Public Class WebSearchTests
     ' window and shows its messages only through the window's own thread.
     <Fact>
     Public Sub RetriveStoresTheTextOfEachMarkedArticle()
-        Dim rows As DataTable = Search("garden")
         Dim dp As New FastContent.DataProvider
         dp.OpenConnection()
         dp.ExecuteNonQuery("INSERT INTO PROJECTS (PROJECT_NAME) VALUES (?)", Guid.NewGuid().ToString())
         Dim p As Integer = dp.ExecuteScalar("SELECT MAX(PROJECT_ID) FROM PROJECTS")
-        For Each r As DataRow In rows.Rows
-            Dim url As String = r("ARTICLE_URL")
-            If r("SOURCE") = "IdeaMarketers.com" Then url = "http://www.ideamarketers.com/library/" & url
-            If r("SOURCE") = "EZineArticles.com" Then url = "http://www.ezinearticles.com" & url
-            dp.ExecuteNonQuery("INSERT INTO ARTICLES (PROJECT_ID, HEADLINE, ARTICLE_URL, SOURCE, RETRIVED) VALUES (?, ?, ?, ?, 0)", p, r("TITLE"), url, r("SOURCE"))
-        Next
         dp.CloseConnection()
+        ' The search's headlines are marked for retrieval as Add selected marks them.
+        Search("garden", Sub(f)
+                             f.Project_id = p
+                             CType(f.Controls.Find("Button2", True)(0), Button).PerformClick()
+                         End Sub)
         Using d As New Dialogs
             Dim f As New FastContent.frmRetriveArticles With {.Project_id = p}
             f.Show()
