@@ -165,26 +165,17 @@ Public Class GallaTix
     <System.ComponentModel.Description("Returns the value of Product Version.")> _
     Public ReadOnly Property Version() As String
         Get
-            Dim strReturn(11) As String
-            strReturn(0) = System.Reflection.Assembly.GetExecutingAssembly.GetName.Name
-            strReturn(1) = " "
-            strReturn(2) = System.Reflection.Assembly.GetExecutingAssembly.GetName.Version.ToString
-            strReturn(3) = System.Environment.NewLine
-            strReturn(4) = Me.ProductVersionDate
-            strReturn(5) = System.Environment.NewLine
-            strReturn(6) = "Example Software Ltd."
-            strReturn(7) = System.Environment.NewLine
-            strReturn(8) = "Example Street 1"
-            strReturn(9) = System.Environment.NewLine
-            strReturn(10) = "Example City"
-            strReturn(11) = System.Environment.NewLine
-            Return (strReturn(0) + strReturn(1) + strReturn(2) + strReturn(3) + strReturn(4) + strReturn(5) + strReturn(6) + strReturn(7) + strReturn(8) + strReturn(9) + strReturn(10) + strReturn(11))
+            Return System.Reflection.Assembly.GetExecutingAssembly.GetName.Name + " " + _
+                System.Reflection.Assembly.GetExecutingAssembly.GetName.Version.ToString + System.Environment.NewLine + _
+                Me.ProductVersionDate + System.Environment.NewLine + _
+                "Example Software Ltd." + System.Environment.NewLine + _
+                "Example Street 1" + System.Environment.NewLine + _
+                "Example City" + System.Environment.NewLine
         End Get
     End Property
 
     Public Function GetProductVersion() As String
-        Dim strReturn As String = System.Reflection.Assembly.GetExecutingAssembly.GetName.Version.ToString
-        GetProductVersion = strReturn
+        Return System.Reflection.Assembly.GetExecutingAssembly.GetName.Version.ToString
     End Function
 
     Private Function ProductVersionDate() As String
