@@ -123,14 +123,14 @@ Public Function Insert(ByVal InsertSql As String) As Boolean
 
   ' The new id is read back as the highest ARTICLE_ID in mProject_id. Project_id must be set
   ' first, and the inserted row must carry that project and the highest id.
-  Dim lastId As String = "SELECT MAX(ARTICLE_ID) FROM " & mTableName & " WHERE PROJECT_ID=" & mProject_id.ToString()
+  Dim lastIdSql As String = "SELECT MAX(ARTICLE_ID) FROM " & mTableName & " WHERE PROJECT_ID=" & mProject_id.ToString()
 
   mDataProvider = New DataProvider()
   mDataProvider.OpenConnection()
   Return_Value = mDataProvider.ExecuteNonQuery(InsertSql)
   ' The id is read back only when the insert succeeded; otherwise Article_id keeps its old value.
   If Return_Value Then
-    mArticle_id = mDataProvider.ExecuteScalar(lastId)
+    mArticle_id = mDataProvider.ExecuteScalar(lastIdSql)
   End If
   mDataProvider.CloseConnection()
   Insert = Return_Value
@@ -161,13 +161,13 @@ End Function
 Public Function GetNextRanking(ByVal Project_id As Integer)
   Dim nextRank As Integer
 
-  Dim sql1 As String = "SELECT MAX(RANKING) FROM " & mTableName & " WHERE PROJECT_ID=" & Project_id.ToString()
+  Dim sql As String = "SELECT MAX(RANKING) FROM " & mTableName & " WHERE PROJECT_ID=" & Project_id.ToString()
   ' A provider left by an earlier call is reused and opened again here.
   If mDataProvider Is Nothing Then
     mDataProvider = New DataProvider()
   End If
   mDataProvider.OpenConnection()
-  nextRank = mDataProvider.ExecuteScalar(sql1)
+  nextRank = mDataProvider.ExecuteScalar(sql)
   ' The next rank is one past the highest, e.g. a maximum of 4 gives 5.
   nextRank = nextRank + 1
 

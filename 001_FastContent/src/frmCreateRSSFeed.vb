@@ -218,7 +218,7 @@ Partial Public Class frmCreateRSSFeed
 		Return s + "..."
 	End Function
 
-	Private Sub frmGeneratePages_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+	Private Sub frmCreateRSSFeed_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 		' This connection stays open until the form closes.
 		mDP.OpenConnection()
 		GetProject()
@@ -296,7 +296,7 @@ Partial Public Class frmCreateRSSFeed
 		Return True
 	End Function
 
-	Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSelSavePath.Click
+	Private Sub btnSelSavePath_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSelSavePath.Click
 		Dim FolderBrowser As DirectoryBrowser
 
 		FolderBrowser = New DirectoryBrowser()
@@ -307,7 +307,7 @@ Partial Public Class frmCreateRSSFeed
 		FolderBrowser = Nothing
 	End Sub
 
-	Private Sub frmGeneratePages_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+	Private Sub frmCreateRSSFeed_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
 		mDP.CloseConnection()
 	End Sub
 

@@ -197,8 +197,8 @@ Public Class frmEditArticles
         End If
     End Sub
     Private Sub SaveNewArticle()
-        Dim mRanking As Integer
-        mRanking = CInt(mArticles.GetNextRanking(mProject_id))
+        Dim ranking As Integer
+        ranking = CInt(mArticles.GetNextRanking(mProject_id))
         Dim sSQL As String = "INSERT INTO ARTICLES (PROJECT_ID,HEADLINE,AUTHOR,ARTICLE_TEXT,custom_HEADLINE,CUSTOM_TEXT,RANKING,ARTICLE_DATE,WEBARTICLE_ID,RETRIVED) VALUES("
         sSQL = sSQL & mProject_id.ToString & ","
         ' Single quotes are doubled so that a quote in the text stays inside the SQL string
@@ -208,7 +208,7 @@ Public Class frmEditArticles
         sSQL = sSQL & "'" & txtArticle.Text.TrimEnd.Replace("'", "''") & "',"
         sSQL = sSQL & "'" & txtCustomTitle.Text.TrimEnd.Replace("'", "''") & "',"
         sSQL = sSQL & "'" & txtCustomText.Text.TrimEnd.Replace("'", "''") & "',"
-        sSQL = sSQL & mRanking.ToString & ","
+        sSQL = sSQL & ranking.ToString & ","
         ' The date is written in the current culture's short date format.
         sSQL = sSQL & "'" & dtpRetrived.Value.ToShortDateString & "',0,1)"
 
@@ -227,7 +227,7 @@ Public Class frmEditArticles
             rowArticle.Item("WEBARTICLE_ID") = 0
             rowArticle.Item("RETRIVED") = 1
             rowArticle.Item("ARTICLE_ID") = mArticles.Article_id
-            rowArticle.Item("RANKING") = mRanking
+            rowArticle.Item("RANKING") = ranking
             rowArticle.EndEdit()
             AddArticle = False
             MsgBox("New article is saved.", MsgBoxStyle.Information)
@@ -465,7 +465,7 @@ Public Class frmEditArticles
         frm.Dispose()
     End Sub
 
-    Private Sub Button9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnViewSourceArticle.Click
+    Private Sub btnViewSourceArticle_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnViewSourceArticle.Click
         If dvArticle.Table Is Nothing Then Exit Sub
         ' An article added here has no source address to show.
         If dvArticle.Count > 0 AndAlso Not IsDBNull(dvArticle.Item(mCurrentIndex)("article_url")) Then
@@ -584,7 +584,7 @@ Public Class frmEditArticles
         End If
     End Sub
 
-    Private Sub Button9_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button9.Click
+    Private Sub Button9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button9.Click
         ' Neighbouring rows hold neighbouring ranks only while the view is sorted by ranking
         ' ascending. Under any other order, swapping with the row above would exchange unrelated
         ' ranks. The view is unsorted after Load, so the user must sort by ranking first.

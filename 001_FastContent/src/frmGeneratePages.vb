@@ -1043,7 +1043,7 @@ Public Class frmGeneratePages
 
     End Function
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSelIndexTemp.Click
+    Private Sub btnSelIndexTemp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSelIndexTemp.Click
 
         Dim dirBrowser As New DirectoryBrowser
         dirBrowser.Description = "Select templeate"

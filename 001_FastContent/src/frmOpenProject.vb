@@ -12,7 +12,7 @@ Public Class frmOpenProject
     ''' </summary>
     Private dvProjects As New DataView
 
-    Private Sub frmProject_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmOpenProject_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         mProject = New Project
         dvProjects.Table = mProject.GetAll
 
@@ -92,7 +92,7 @@ Public Class frmOpenProject
         End If
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOpen2.Click
+    Private Sub btnOpen2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOpen2.Click
         OpenProject()
     End Sub
 

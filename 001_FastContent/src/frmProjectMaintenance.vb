@@ -20,7 +20,7 @@ Public Class frmProjectMaintenance
         End Set
     End Property
 
-    Private Sub frmCopyTo_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmProjectMaintenance_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         'Get projects from database
         mProject = New Project()
         ' The list binds through this DataView, so PROJECT_NAME and PROJECT_ID must exist in the

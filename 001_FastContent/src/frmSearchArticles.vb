@@ -1010,24 +1010,24 @@ Public Class frmSearchArticles
                     End While
                 End If
                 For i = 0 To results.resultElements.GetUpperBound(0)
-                    Dim mDocumentUrl As String
+                    Dim articleMarker As String
                     If sourceSite.ToUpper.TrimEnd = "EZINEARTICLES.COM (GOOGLE SEARCH)" Then
-                        mDocumentUrl = "&id="
+                        articleMarker = "&id="
                     ElseIf sourceSite.ToUpper.TrimEnd = "ISNARE.COM (GOOGLE SEARCH)" Then
-                        mDocumentUrl = "&ca="
+                        articleMarker = "&ca="
                     ElseIf sourceSite.ToUpper.TrimEnd = "GOARTICLES.COM (GOOGLE SEARCH)" Then
-                        mDocumentUrl = "C="
+                        articleMarker = "C="
                     ElseIf sourceSite.ToUpper.TrimEnd = "ARTICLECITY.COM (GOOGLE SEARCH)" Then
-                        mDocumentUrl = "article_"
+                        articleMarker = "article_"
                     ElseIf sourceSite.ToUpper.TrimEnd = "CONTENTDESK.COM (GOOGLE SEARCH)" Then
-                        mDocumentUrl = "articleid="
+                        articleMarker = "articleid="
                     ElseIf sourceSite.ToUpper.TrimEnd = "ARTICLEHUB.COM (GOOGLE SEARCH)" Then
-                        mDocumentUrl = "articlehub.com"
+                        articleMarker = "articlehub.com"
                     End If
                     ' The marker is used as a regular expression and must occur exactly once in
                     ' the result URL. Results without it, such as Google directory or category
                     ' pages, are dropped along with untitled ones.
-                    Dim RegexObj As Regex = New Regex(mDocumentUrl)
+                    Dim RegexObj As Regex = New Regex(articleMarker)
                     Dim MatchCol As MatchCollection = RegexObj.Matches(results.resultElements(i).URL)
                     ' avoid displaying google/category/ google directory url's
                     If MatchCol.Count = 1 AndAlso Not results.resultElements(i).title Is Nothing AndAlso results.resultElements(i).title.TrimEnd.Length > 0 Then
