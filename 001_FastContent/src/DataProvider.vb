@@ -80,10 +80,9 @@ Public Class DataProvider
         Next
 
         Try
-            Dim i As Integer
             ' The affected row count is discarded; True only means no exception, even when no rows
             ' matched.
-            i = cmd.ExecuteNonQuery
+            cmd.ExecuteNonQuery()
         Catch ex As Exception
             'If the cause of the error was a unique constraint return false
             mLogger.WriteException(ex, sqltext)
@@ -103,8 +102,7 @@ Public Class DataProvider
         cmd.CommandText = sqltext
 
         Try
-            Dim i As Integer
-            i = cmd.ExecuteNonQuery
+            cmd.ExecuteNonQuery()
         Catch ex As Exception
             'If the cause of the error was a unique constraint return false
             Return False

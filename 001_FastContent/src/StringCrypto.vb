@@ -135,7 +135,6 @@ Public Class StringCrypto
 
     Public Sub Clear()
         clientDESCryptoServiceProvider.Clear()
-        clientDESCryptoServiceProvider.Clear()
     End Sub
 
     Private Function FormatKey(ByVal keystring As String) As String

@@ -52,7 +52,6 @@ Public Class frmAbout
     End Sub
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
-        Dim myHelpProcess As New System.Diagnostics.Process
 
         ' HomePageVisited is set by this button and by BuySwReg, but not by the forum button.
         HomePageVisited = True
@@ -62,7 +61,6 @@ Public Class frmAbout
 
     ' Visit Forum
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
-        Dim myHelpProcess As New System.Diagnostics.Process
         System.Diagnostics.Process.Start(SupportForumUrl)
     End Sub
 
@@ -71,7 +69,6 @@ Public Class frmAbout
     End Sub
 
     Private Sub BuyPayDotCom()
-        Dim myHelpProcess As New System.Diagnostics.Process
         Dim url As String = "http://www.softvendor.example/index.php#stormpay"
         System.Diagnostics.Process.Start(url)
     End Sub
@@ -86,7 +83,6 @@ Public Class frmAbout
     ''' </summary>
     Private Sub BuySwReg()
         Dim url As String = "http://www.softvendor.example/index.php#swreg"
-        Dim myHelpProcess As New System.Diagnostics.Process
         HomePageVisited = True
         System.Diagnostics.Process.Start(url)
     End Sub

@@ -80,14 +80,13 @@ Public Class frmAdSenseCode
                 Return False
             End If
         Else
-            Dim x As String
-            x = "UPDATE AdSenseCode SET "
-            x &= "ADUNIT1='" & txtAdUnit1.Text.TrimEnd.Replace("'", "''") & "',"
-            x &= "ADUNIT2='" & txtAdUnit2.Text.TrimEnd.Replace("'", "''") & "',"
-            x &= "ADUNIT3='" & txtAdUnit3.Text.TrimEnd.Replace("'", "''") & "',"
+            lcSql = "UPDATE AdSenseCode SET "
+            lcSql &= "ADUNIT1='" & txtAdUnit1.Text.TrimEnd.Replace("'", "''") & "',"
+            lcSql &= "ADUNIT2='" & txtAdUnit2.Text.TrimEnd.Replace("'", "''") & "',"
+            lcSql &= "ADUNIT3='" & txtAdUnit3.Text.TrimEnd.Replace("'", "''") & "',"
             ' Every row with this project id gets the same four values.
-            x &= "SEARCHCODE='" & txtSearchCode.Text.TrimEnd.Replace("'", "''") & "' WHERE PROJECT_ID=" & Me.mProject_id.ToString
-            If mDP.ExecuteNonQuery(x) Then
+            lcSql &= "SEARCHCODE='" & txtSearchCode.Text.TrimEnd.Replace("'", "''") & "' WHERE PROJECT_ID=" & Me.mProject_id.ToString
+            If mDP.ExecuteNonQuery(lcSql) Then
                 Return True
             Else
                 Return False

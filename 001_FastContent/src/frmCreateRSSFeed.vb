@@ -77,11 +77,9 @@ Partial Public Class frmCreateRSSFeed
 			MsgBox("Invalid URL address !!!", MsgBoxStyle.Exclamation)
 			Return
 		End Try
-		Dim success As Boolean
 		' Settings are written to the project before the feed. If the update fails, no file is
 		' written.
-		success = SaveProject()
-		If Not success Then Return
+		If Not SaveProject() Then Return
 		If Not Directory.Exists(mSavePath) Then
 			Directory.CreateDirectory(mSavePath)
 		End If

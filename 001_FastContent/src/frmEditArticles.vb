@@ -470,11 +470,8 @@ Public Class frmEditArticles
         ' An article added here has no source address to show.
         If dvArticle.Count > 0 AndAlso Not IsDBNull(dvArticle.Item(mCurrentIndex)("article_url")) Then
             Dim frm As New frmViewArticle
-            Dim URL As String
             ' The search stores the complete address, site prefix included.
-            URL = CStr(dvArticle.Item(mCurrentIndex)("article_url"))
-
-            frm.ArticleURL = URL
+            frm.ArticleURL = CStr(dvArticle.Item(mCurrentIndex)("article_url"))
             frm.WindowState = FormWindowState.Maximized
             frm.StartPosition = FormStartPosition.CenterScreen
             frm.Show()

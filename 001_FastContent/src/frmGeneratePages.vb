@@ -155,7 +155,6 @@ Public Class frmGeneratePages
             Dim mArticleTitle As String = String.Empty
             Dim mArticleAuthor As String = String.Empty
             Dim mCustomTitle As String = String.Empty
-            Dim mArticleText As String = String.Empty
             Dim mCustomText As String = String.Empty
             Dim mRelatedLinks As String
             Dim mNumOfRelatedLink As Integer
@@ -414,7 +413,7 @@ Public Class frmGeneratePages
 
     Private Function CreateIndexPages() As Boolean
 
-        Dim mFrom, mTo, iPage, mPageCount, mIndex As Integer
+        Dim mFrom, mTo, mPageCount, mIndex As Integer
         ' "/" is floating division here, and CType to Integer rounds to nearest with ties to even
         ' rather than truncating. So the result is raised by one only when rounding went down.
         ' Example, 10 per page: 23 gives 2.3, rounded 2, so 3 pages. 25 gives 2.5, rounded 2, so 3
@@ -1180,7 +1179,6 @@ Public Class frmGeneratePages
             ArticlePath = txtSavePath.Text & "/" & mPage
 
             If System.IO.File.Exists(ArticlePath) Then
-                Dim mPreview As New Process
                 Process.Start(ArticlePath)
             Else
                 MsgBox("File is missing >> " & ArticlePath, MsgBoxStyle.Exclamation)

@@ -69,7 +69,6 @@ Public Class frmRetriveArticles
     Private Sub GetArticles()
         Dim dv As New DataView
         Dim sSQL As String
-        Dim Query As String
         Dim isGoogleCache As Boolean
         Dim db As New DataProvider
         mArticles = New Article
@@ -236,7 +235,6 @@ Public Class frmRetriveArticles
             Dim g As Byte()
             Dim success As Boolean
             success = False
-            Dim ex As Exception
             Dim tries As Integer = 0
             ' A failed call is retried every 500 ms; after GoogleTries failed calls the article
             ' counts as an error and is left for a later run.
@@ -245,8 +243,7 @@ Public Class frmRetriveArticles
                     g = ws.doGetCachedPage(mGoogleKey, url)
                     strData = System.Text.Encoding.Default.GetString(g)
                     success = True
-                Catch ex2 As Exception
-                    ex = ex2
+                Catch ex As Exception
                     OnFormThread(Sub() StatusBarPanel1.Text = "Google API error - new API call is generated please wait.")
                     If mErrorMessages < 51 Then
                         mErrors = mErrors & vbCrLf & ex.ToString & vbCrLf
@@ -315,12 +312,9 @@ Public Class frmRetriveArticles
         objRegEx = New Regex(strRegEx, RegexOptions.IgnoreCase Or RegexOptions.Singleline)
 
         objMatchs = objRegEx.Matches(strData)
-        Dim Article As String
         For Each objMatch In objMatchs
 
-            Article = objMatch.Groups("Article").Value
-
-            Return (Article)
+            Return objMatch.Groups("Article").Value
         Next
 
         Dim strNotFoundRegEx As String = "did not match any documents."

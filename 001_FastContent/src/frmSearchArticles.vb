@@ -874,9 +874,7 @@ Public Class frmSearchArticles
             mPattern = "</strong>"
             mTitle = mTitle.Replace(mPattern, "")
             'replace <font style="background-color:#FFFF00;">devices</font>
-            Dim tmpStr As String
-            tmpStr = "<font style=""background-color:#FFFF00;"">"
-            mTitle = mTitle.Replace(tmpStr, "")
+            mTitle = mTitle.Replace("<font style=""background-color:#FFFF00;"">", "")
             mTitle = mTitle.Replace("</font>", "")
             mPattern = "&#63;"
             mAuthor = mAuthor.Replace(mPattern, "?")
@@ -1057,9 +1055,7 @@ Public Class frmSearchArticles
                         ' &quot; is removed rather than turned into a quote.
                         title = title.Replace("&quot;", "")
                         'replace <font style="background-color:#FFFF00;">devices</font>
-                        Dim tmpStr As String
-                        tmpStr = "<font style=""background-color:#FFFF00;"">"
-                        title = title.Replace(tmpStr, "")
+                        title = title.Replace("<font style=""background-color:#FFFF00;"">", "")
                         title = title.Replace("</font>", "")
                         Dim strSQL As String
                         strSQL = "SELECT 1 FROM ARTICLES WHERE RTRIM(snippet)='" & title.TrimEnd.Replace("'", " ") & "' AND PROJECT_ID=" & mProject_id.ToString
