@@ -32,7 +32,7 @@ Public Class frmAbout
     ''' later changes to LicOk do not affect them.
     ''' </summary>
     Private Sub frmAbout_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Me.Label1.Text = "Application: " & Application.ProductName & " " & "Version: " & Application.ProductVersion & Chr(13) & Chr(10) & "If you need any assistance email me at support@softvendor.example"
+        Me.Label1.Text = "Application: " & Application.ProductName & " " & "Version: " & Application.ProductVersion & vbCrLf & "If you need any assistance email me at support@softvendor.example"
         Dim RefCode As String
         If mLicOk = True Then
             ' A version of "1.2.3" gives the referral code "app123" when licensed, "demo123"

@@ -301,7 +301,7 @@ Public Class frmGeneratePages
 
                 'generate list of keywords
                 'get the words from the article
-                Dim arrTokens() As Char = {" "c, "."c, ","c, "‘"c, "!"c, ";"c, ":"c, ChrW(10), ChrW(13)}
+                Dim arrTokens() As Char = {" "c, "."c, ","c, "‘"c, "!"c, ";"c, ":"c, ControlChars.Lf, ControlChars.Cr}
                 ' Keywords are taken from the finished snippet, HTML included. IsValidWord rejects
                 ' tag pieces. Consecutive separators give empty strings, which the length test in
                 ' IsValidWord drops.
@@ -598,7 +598,7 @@ Public Class frmGeneratePages
 
         'generate list of keywords
         'get the words from the article
-        Dim arrTokens() As Char = {" "c, "."c, ","c, "‘"c, "!"c, ";"c, ":"c, ChrW(10), ChrW(13)}
+        Dim arrTokens() As Char = {" "c, "."c, ","c, "‘"c, "!"c, ";"c, ":"c, ControlChars.Lf, ControlChars.Cr}
         Dim arrWords() As String = mArticlesList.Split(arrTokens)
         Dim ht As New Hashtable()
         Dim mKey As String
@@ -1110,7 +1110,7 @@ Public Class frmGeneratePages
 
         fileName = fileName.Replace("´", "")
         fileName = fileName.Replace("'", "")
-        fileName = fileName.Replace(Chr(34), "")
+        fileName = fileName.Replace(ControlChars.Quote, "")
         fileName = fileName.Replace(".", "")
         fileName = fileName.Replace(",", "")
         fileName = fileName.Replace(":", "")
@@ -1295,11 +1295,11 @@ Public Class frmGeneratePages
                 sb.Append("dynamic" & "|")
                 ' Line feeds are replaced because a line feed ends each record; one inside a field
                 ' would split the line.
-                sb.Append(CType(dvArticle.Item(i)("HEADLINE"), String).Replace(ChrW(10), " ").TrimEnd & "|")
-                sb.Append(mStrArticle.Replace(ChrW(10), " "))
+                sb.Append(CType(dvArticle.Item(i)("HEADLINE"), String).Replace(ControlChars.Lf, " ").TrimEnd & "|")
+                sb.Append(mStrArticle.Replace(ControlChars.Lf, " "))
                 sb.Append("<BR><BR><A HREF=""" & mFileName & """>Read more</A>")
                 sb.Append("|")
-                sb.Append("XX" & ChrW(10))
+                sb.Append("XX" & ControlChars.Lf)
 
 
             Next i

@@ -142,7 +142,7 @@ Public Class frmRetriveArticles
                         If text.TrimEnd.Length > 0 Then
                             text = text.Replace("&#63;", "?")
                             text = text.Replace("&#58;", ":")
-                            text = text.Replace("&#34;", Chr(34))
+                            text = text.Replace("&#34;", ControlChars.Quote)
                             text = text.Replace("&#39;", "'")
                             text = text.Replace("&#40;", "(")
                             text = text.Replace("&#41;", ")")
@@ -401,7 +401,7 @@ Public Class frmRetriveArticles
             'has to be doubled
             title = title.Replace("&#63;", "?")
             title = title.Replace("&#58;", ":")
-            title = title.Replace("&#34;", Chr(34))
+            title = title.Replace("&#34;", ControlChars.Quote)
             title = title.Replace("&#39;", "'")
             title = title.Replace("&#40;", "(")
             title = title.Replace("&#41;", ")")

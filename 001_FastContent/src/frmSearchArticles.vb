@@ -998,7 +998,7 @@ Public Class frmSearchArticles
                 If startRecord > 0 Then
                     While Not googleSuccess
                         Try
-                            results = service.doGoogleSearch(mGoogleKey, searchTerm, startRecord, 10, False, "", False, "", "", "")
+                            results = service.doGoogleSearch(mGoogleKey, searchTerm, startRecord, maxRecords, False, "", False, "", "", "")
                             googleSuccess = True
                         Catch ex As Exception
                             OnFormThread(Sub() StatusBarPanel1.Text = "Google API error - new API call is generated please wait.")
