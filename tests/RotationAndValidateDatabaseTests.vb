@@ -2,7 +2,7 @@
 ''' Generate links for rotation and Validate Database, through their forms' own code on the
 ''' program's database.
 ''' </summary>
-Public Class FormsBTests
+Public Class RotationAndValidateDatabaseTests
     <Fact>
     Public Sub RotationLinksPointAtEachRetrievedArticlesPage()
         Dim dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "fc_rotation")

@@ -2,7 +2,7 @@
 ''' Settings: the Google key goes through DataProvider into AppSettings, where searches and
 ''' retrievals read it.
 ''' </summary>
-Public Class FormsATests
+Public Class SettingsTests
     <Fact>
     Public Sub SettingsKeepsTheGoogleKeyInOneRow()
         ' The first save inserts the row into the empty table, the second updates it.
