@@ -55,7 +55,7 @@ Public Class frmMain
 
 #Region "Menu Events"
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmMain_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' The handler is attached before the licence check and the start dialog, so exceptions
         ' raised on the UI thread from here on are shown and logged instead of ending the program.
         AddHandler Application.ThreadException, AddressOf HandleExp

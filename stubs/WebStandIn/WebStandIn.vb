@@ -236,16 +236,16 @@ Module WebStandIn
     Function GoogleApi(ByVal body As String, ByRef status As String) As String
         Dim doc As New Xml.XmlDocument
         doc.LoadXml(body)
-        Dim call1 As Xml.XmlNode = doc.SelectSingleNode("//*[local-name()='Body']/*")
+        Dim soapCall As Xml.XmlNode = doc.SelectSingleNode("//*[local-name()='Body']/*")
         Dim arg As New Dictionary(Of String, String)
-        For Each n As Xml.XmlNode In call1.ChildNodes
+        For Each n As Xml.XmlNode In soapCall.ChildNodes
             arg(n.LocalName) = n.InnerText
         Next
         Dim result As String
         If arg("key").Trim().Length = 0 Then
             status = "500 Internal Server Error"
             result = "<SOAP-ENV:Fault><faultcode>SOAP-ENV:Server</faultcode><faultstring>Invalid authorization key: " & arg("key") & "</faultstring></SOAP-ENV:Fault>"
-        ElseIf call1.LocalName = "doGetCachedPage" Then
+        ElseIf soapCall.LocalName = "doGetCachedPage" Then
             Dim page As Page = PageAt(arg("url"))
             Dim html As String = If(page Is Nothing, "<html><body>Your search - " & Enc(arg("url")) & " - did not match any documents.</body></html>", PageHtml(page))
             result = Reply("doGetCachedPage", "<return xsi:type=""xsd:base64Binary"">" & Convert.ToBase64String(Encoding.UTF8.GetBytes(html)) & "</return>")
