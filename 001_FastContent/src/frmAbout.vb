@@ -52,7 +52,6 @@ Public Class frmAbout
     End Sub
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
-
         ' HomePageVisited is set by this button and by BuySwReg, but not by the forum button.
         HomePageVisited = True
         ' Process.Start with a URL opens it through the shell's default browser.
