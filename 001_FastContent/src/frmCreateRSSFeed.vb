@@ -161,8 +161,10 @@ Partial Public Class frmCreateRSSFeed
 						Project_name.TrimEnd.Replace(" ", "_") & ".xml"
 			feed.Write(FileName)
 
-			OnFormThread(Sub() MsgBox("Rss Feed is created file: " & FileName, MsgBoxStyle.Information))
-			OnFormThread(Sub() StatusBarPanel1.Text = "Rss Feed is created file: " & FileName)
+			OnFormThread(Sub()
+				MsgBox("Rss Feed is created file: " & FileName, MsgBoxStyle.Information)
+				StatusBarPanel1.Text = "Rss Feed is created file: " & FileName
+			End Sub)
 			Dim mb As MsgBoxResult
 			OnFormThread(Sub() mb = MsgBox("Do you want to preview created feed?", MsgBoxStyle.YesNo))
 			If mb = MsgBoxResult.Yes Then
@@ -176,8 +178,10 @@ Partial Public Class frmCreateRSSFeed
 
 			OnFormThread(Sub() ProgressBar1.Value = 0)
 		Else
-			OnFormThread(Sub() MsgBox("There is no articles in this project !!!", MsgBoxStyle.Exclamation))
-			OnFormThread(Sub() StatusBarPanel1.Text = "")
+			OnFormThread(Sub()
+				MsgBox("There is no articles in this project !!!", MsgBoxStyle.Exclamation)
+				StatusBarPanel1.Text = ""
+			End Sub)
 		End If
 	End Sub
 

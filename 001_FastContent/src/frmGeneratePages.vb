@@ -88,8 +88,10 @@ Public Class frmGeneratePages
                 ' before any article page is written, but index pages already written stay on
                 ' disk.
                 If Not CreateIndexPages() Then
-                    OnFormThread(Sub() ProgressBar1.Value = 0)
-                    OnFormThread(Sub() StatusBarPanel1.Text = "")
+                    OnFormThread(Sub()
+                                     ProgressBar1.Value = 0
+                                     StatusBarPanel1.Text = ""
+                                 End Sub)
                     Exit Sub
                 End If
 
@@ -100,8 +102,10 @@ Public Class frmGeneratePages
                 'has to be done after index pages have been created
                 CreateArticlesPages()
 
-                OnFormThread(Sub() ProgressBar1.Value = 0)
-                OnFormThread(Sub() StatusBarPanel1.Text = "")
+                OnFormThread(Sub()
+                                 ProgressBar1.Value = 0
+                                 StatusBarPanel1.Text = ""
+                             End Sub)
             Else
                 OnFormThread(Sub() MsgBox("There is no articles for page generation !!!", MsgBoxStyle.Information))
             End If
@@ -201,8 +205,10 @@ Public Class frmGeneratePages
                     End If
                 End If
 
-                OnFormThread(Sub() StatusBarPanel1.Text = "Creating article page " & (i + 1).ToString & " of " & dvArticle.Count.ToString)
-                OnFormThread(Sub() ProgressBar1.PerformStep())
+                OnFormThread(Sub()
+                                 StatusBarPanel1.Text = "Creating article page " & (i + 1).ToString & " of " & dvArticle.Count.ToString
+                                 ProgressBar1.PerformStep()
+                             End Sub)
 
 
                 'generate snippet
@@ -432,8 +438,10 @@ Public Class frmGeneratePages
 
         For mIndex = 1 To mPageCount
 
-            OnFormThread(Sub() StatusBarPanel1.Text = "Creating index page " & mIndex.ToString & " of " & mPageCount.ToString)
-            OnFormThread(Sub() ProgressBar1.PerformStep())
+            OnFormThread(Sub()
+                             StatusBarPanel1.Text = "Creating index page " & mIndex.ToString & " of " & mPageCount.ToString
+                             ProgressBar1.PerformStep()
+                         End Sub)
 
             ' Article range for one page. Example, 10 per page: page 1 covers 0..9 and page 3
             ' covers 20..29. CreateIndexPage clamps the end on the last page.

@@ -73,8 +73,10 @@ Public Class frmRetriveArticles
         Dim db As New DataProvider
         mArticles = New Article
         dv.Table = mArticles.GetArticlesForRetrival(mProject_id)
-        OnFormThread(Sub() ProgressBar1.Value = 0)
-        OnFormThread(Sub() ProgressBar1.Step = 1)
+        OnFormThread(Sub()
+                         ProgressBar1.Value = 0
+                         ProgressBar1.Step = 1
+                     End Sub)
         Dim text As String
         Dim headline As String
         Dim author As String
@@ -83,8 +85,10 @@ Public Class frmRetriveArticles
         If dv.Count > 0 Then
             OnFormThread(Sub() ProgressBar1.Maximum = dv.Count - 1)
             For i = 0 To dv.Count - 1
-                OnFormThread(Sub() ProgressBar1.PerformStep())
-                OnFormThread(Sub() StatusBarPanel1.Text = "Retriving " & (i + 1).ToString & " of " & dv.Count.ToString & " articles")
+                OnFormThread(Sub()
+                                 ProgressBar1.PerformStep()
+                                 StatusBarPanel1.Text = "Retriving " & (i + 1).ToString & " of " & dv.Count.ToString & " articles"
+                             End Sub)
                 If Not IsDBNull(dv(i)("Article_url")) Then
                     Dim SourceSite As String
                     SourceSite = dv(i)("source")
@@ -222,8 +226,10 @@ Public Class frmRetriveArticles
                                  frmTextbox.ShowDialog()
                              End Sub)
             End If
-            OnFormThread(Sub() MsgBox("Finished articles  retrieving.", MsgBoxStyle.Information))
-            OnFormThread(Sub() ProgressBar1.Value = 0)
+            OnFormThread(Sub()
+                             MsgBox("Finished articles  retrieving.", MsgBoxStyle.Information)
+                             ProgressBar1.Value = 0
+                         End Sub)
         Else
             OnFormThread(Sub() MsgBox("There are no articles for retrival !!!", MsgBoxStyle.Exclamation))
         End If

@@ -326,9 +326,11 @@ Public Class frmSearchArticles
                     If readHtmlPageWithPost("http://www.family-content.com/cgi-bin/articles/search.pl", URL) Then
                         ParseRootDocument(directory)
                         If articleCount > 0 Then
-                            OnFormThread(Sub() ProgressBar1.Value = 0)
-                            OnFormThread(Sub() ProgressBar1.Step = 20)
-                            OnFormThread(Sub() ProgressBar1.Maximum = articleCount)
+                            OnFormThread(Sub()
+                                             ProgressBar1.Value = 0
+                                             ProgressBar1.Step = 20
+                                             ProgressBar1.Maximum = articleCount
+                                         End Sub)
                             ' Results come in pages of 20, with the first page taken from the
                             ' search above. For 45 results n runs 1, 21, 41 and the status shows 1
                             ' to 21, 21 to 41 and 41 to 45.
@@ -378,9 +380,11 @@ Public Class frmSearchArticles
                     If readHtmlPageWithPost("http://www.ideamarketers.com/library/results.cfm?wherefrom=SEARCH", URL) Then
                         ParseRootDocument(directory)
                         If articleCount > 0 Then
-                            OnFormThread(Sub() ProgressBar1.Value = 0)
-                            OnFormThread(Sub() ProgressBar1.Step = 10)
-                            OnFormThread(Sub() ProgressBar1.Maximum = articleCount)
+                            OnFormThread(Sub()
+                                             ProgressBar1.Value = 0
+                                             ProgressBar1.Step = 10
+                                             ProgressBar1.Maximum = articleCount
+                                         End Sub)
                             ' Results come in pages of 10, with the first page taken from the POST
                             ' above.
                             For n = 1 To articleCount Step 10
@@ -422,12 +426,16 @@ Public Class frmSearchArticles
         Try
             ' Binding is queued to the form's thread. The table is complete by now.
             Me.BeginInvoke(CallDataBindToDataGrid)
-            OnFormThread(Sub() ProgressBar1.Value = 0)
-            OnFormThread(Sub() StatusBarPanel1.Text = "Article headlines retrived")
-            OnFormThread(Sub() btnStart.Enabled = True)
+            OnFormThread(Sub()
+                             ProgressBar1.Value = 0
+                             StatusBarPanel1.Text = "Article headlines retrived"
+                             btnStart.Enabled = True
+                         End Sub)
         Catch ex As Exception
-            OnFormThread(Sub() MsgBox("There is problem with datagrid binding after search has finished.", MsgBoxStyle.Critical))
-            OnFormThread(Sub() mLogger.WriteException(ex))
+            OnFormThread(Sub()
+                             MsgBox("There is problem with datagrid binding after search has finished.", MsgBoxStyle.Critical)
+                             mLogger.WriteException(ex)
+                         End Sub)
         End Try
     End Sub
     Private Sub SearchStopped()
@@ -435,13 +443,17 @@ Public Class frmSearchArticles
             ' The parse loops set a snippet filter on DefaultView while they run; it is cleared so
             ' the grid shows every row.
             mDatatable.DefaultView.RowFilter = Nothing
-            OnFormThread(Sub() StatusBarPanel1.Text = "Article headlines search stopped")
-            OnFormThread(Sub() ProgressBar1.Value = 0)
+            OnFormThread(Sub()
+                             StatusBarPanel1.Text = "Article headlines search stopped"
+                             ProgressBar1.Value = 0
+                         End Sub)
             Me.BeginInvoke(CallDataBindToDataGrid)
             OnFormThread(Sub() btnStart.Enabled = True)
         Catch ex As Exception
-            OnFormThread(Sub() MsgBox("There is problem with datagrid binding after search has finished.", MsgBoxStyle.Critical))
-            OnFormThread(Sub() mLogger.WriteException(ex))
+            OnFormThread(Sub()
+                             MsgBox("There is problem with datagrid binding after search has finished.", MsgBoxStyle.Critical)
+                             mLogger.WriteException(ex)
+                         End Sub)
         End Try
 
     End Sub
@@ -965,9 +977,11 @@ Public Class frmSearchArticles
                 ' these retry loops.
                 results = service.doGoogleSearch(mGoogleKey, searchTerm, startRecord, maxRecords, False, "", False, "", "", "")
                 googleCount = results.estimatedTotalResultsCount
-                OnFormThread(Sub() ProgressBar1.Value = 0)
-                OnFormThread(Sub() ProgressBar1.Step = 10)
-                OnFormThread(Sub() ProgressBar1.Maximum = googleCount)
+                OnFormThread(Sub()
+                                 ProgressBar1.Value = 0
+                                 ProgressBar1.Step = 10
+                                 ProgressBar1.Maximum = googleCount
+                             End Sub)
                 googleSuccess = True
             Catch ex As Exception
                 OnFormThread(Sub() StatusBarPanel1.Text = "Google API error - new API call is generated please wait.")
@@ -1089,8 +1103,10 @@ Public Class frmSearchArticles
                 End If
             Next
             mDatatable.DefaultView.RowFilter = Nothing
-            OnFormThread(Sub() StatusBarPanel1.Text = "Article headlines retrived")
-            OnFormThread(Sub() ProgressBar1.Value = 0)
+            OnFormThread(Sub()
+                             StatusBarPanel1.Text = "Article headlines retrived"
+                             ProgressBar1.Value = 0
+                         End Sub)
         End If
 
     End Sub

@@ -194,8 +194,10 @@ Public Class frmSearchLocal
                          Button4.Enabled = True
                          btnCopy.Enabled = True
                      End Sub)
-        OnFormThread(Sub() StatusBarPanel1.Text = "Copying finished.")
-        OnFormThread(Sub() MsgBox("Copying finished.", MsgBoxStyle.Information))
+        OnFormThread(Sub()
+                         StatusBarPanel1.Text = "Copying finished."
+                         MsgBox("Copying finished.", MsgBoxStyle.Information)
+                     End Sub)
 
 
     End Sub
