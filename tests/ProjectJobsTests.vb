@@ -18,7 +18,7 @@ Public Class ProjectJobsTests
     End Function
 
     ' A stored project and its articles (headline, text, retrieved, ranking); returns its id.
-    Private Shared Function NewProject(ByVal name As String, ByVal ParamArray articles()() As Object) As Integer
+    Friend Shared Function NewProject(ByVal name As String, ByVal ParamArray articles()() As Object) As Integer
         Dim dp As New FastContent.DataProvider
         dp.OpenConnection()
         dp.ExecuteNonQuery("INSERT INTO PROJECTS (PROJECT_NAME) VALUES (?)", name)

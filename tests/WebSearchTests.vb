@@ -72,11 +72,7 @@ Public Class WebSearchTests
 
     <Fact>
     Public Sub AddSelectedStoresEveryTickedHeadlineTheFirstOneToo()
-        Dim dp As New FastContent.DataProvider
-        dp.OpenConnection()
-        dp.ExecuteNonQuery("INSERT INTO PROJECTS (PROJECT_NAME) VALUES (?)", Guid.NewGuid().ToString())
-        Dim p As Integer = dp.ExecuteScalar("SELECT MAX(PROJECT_ID) FROM PROJECTS")
-        dp.CloseConnection()
+        Dim p As Integer = ProjectJobsTests.NewProject(Guid.NewGuid().ToString())
         Dim titles As New List(Of String)
         Search("garden", Sub(f)
                              f.Project_id = p
@@ -125,11 +121,7 @@ Public Class WebSearchTests
     ' window and shows its messages only through the window's own thread.
     <Fact>
     Public Sub RetriveStoresTheTextOfEachMarkedArticle()
-        Dim dp As New FastContent.DataProvider
-        dp.OpenConnection()
-        dp.ExecuteNonQuery("INSERT INTO PROJECTS (PROJECT_NAME) VALUES (?)", Guid.NewGuid().ToString())
-        Dim p As Integer = dp.ExecuteScalar("SELECT MAX(PROJECT_ID) FROM PROJECTS")
-        dp.CloseConnection()
+        Dim p As Integer = ProjectJobsTests.NewProject(Guid.NewGuid().ToString())
         ' The search's headlines are marked for retrieval as Add selected marks them.
         Search("garden", Sub(f)
                              f.Project_id = p
